@@ -1,0 +1,119 @@
+Imports TorleLio.Enums
+
+Public Class PositionReadout
+
+    Private frequency As Integer
+    Private doCheck As Boolean
+    Private checkRunning As Boolean
+    Private checkLock As New Object
+
+    Private configs As Configuration
+    Private comm As Communicator
+    Private logs As Logger
+
+    ''' <summary>
+    ''' Must be called before the form first loads, since Load reads positions at once.
+    ''' </summary>
+    Public Sub setLoader(ByVal loader As Loader, ByVal config As Configuration, ByVal c As Communicator, ByVal l As Logger)
+        Me.configs = config
+        Me.comm = c
+        Me.logs = l
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HideButton.Click
+        Me.Hide()
+    End Sub
+
+    Private Sub UpdateCheckBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UpdateCheckBox.CheckedChanged
+        ' The flag is set before checking for a running loop, so an existing loop picks up the
+        ' change and stops after its current sleep when unchecked.
+        Me.doCheck = Me.UpdateCheckBox.Checked
+        Dim running As Boolean
+        SyncLock checkLock
+            running = Me.checkRunning
+        End SyncLock
+        If Not running Then
+            Dim checkThread As New Threading.Thread(AddressOf getPositionsContinuous)
+            checkThread.Start()
+        End If
+    End Sub
+
+    Private Sub UpdateFrequencyTextBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UpdateFrequencyTextBox.TextChanged
+        Try
+            ' Text that does not parse keeps the previous interval.
+            frequency = Integer.Parse(UpdateFrequencyTextBox.Text)
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Private Sub getPositionsContinuous()
+        SyncLock checkLock
+            checkRunning = True
+        End SyncLock
+        Do While Me.doCheck
+            ' Invoke runs the read on the UI thread, which owns the text boxes, and blocks until
+            ' it finishes, so the sleep below starts only after each read.
+            HideButton.Invoke(New Action(AddressOf getPositions))
+            ' Setting the designer text of "200" also runs the TextChanged handler, so the
+            ' interval starts at 200 ms.
+            Threading.Thread.Sleep(frequency)
+        Loop
+        SyncLock checkLock
+            checkRunning = False
+        End SyncLock
+    End Sub
+
+    Private Sub getPositions()
+        ' Fields are reset first so a drive that is not configured or fails to read shows "--"
+        ' instead of a stale count.
+        Me.RotationPositionTextBox.Text = "--"
+        Me.EndEffectorPositionTextBox.Text = "--"
+        Me.UpDownZPositionTextBox.Text = "--"
+        Me.CassetteElevatorPositionTextBox.Text = "--"
+        Me.ElevatorEncoderPositionTextBox.Text = "--"
+        Me.MacroSpinCountsTextBox.Text = "--"
+        Me.MacroFlipCountsTextBox.Text = "--"
+
+        Dim pos As Int64
+        For Each d As Enums.Drive In configs.ValidDriveNames
+
+            Try
+                If d = Drive.E Then
+                    pos = comm.readLongVariable(d, "POS")
+                Else
+                    pos = comm.readLongVariable(d, "P")
+                End If
+                Select Case d
+                    Case Drive.E
+                        EndEffectorPositionTextBox.Text = pos.ToString
+                    Case Drive.P
+                        RotationPositionTextBox.Text = pos.ToString
+                    Case Drive.Z
+                        UpDownZPositionTextBox.Text = pos.ToString
+                    Case Drive.S
+                        MacroSpinCountsTextBox.Text = pos.ToString
+                    Case Drive.T
+                        MacroFlipCountsTextBox.Text = pos.ToString
+                    Case Drive.U
+                        CassetteElevatorPositionTextBox.Text = pos.ToString
+                End Select
+            Catch ex As Exception
+                logs.log("Exception while reading motor " & d.ToString & " position: " + ex.Message, "PositionReadout", LogPriority.WARNING)
+            End Try
+
+        Next
+
+        Try
+            pos = comm.readDoubleVariable(Drive.E, "CTR2")
+            ElevatorEncoderPositionTextBox.Text = pos.ToString
+        Catch ex As Exception
+            logs.log("Exception while reading encoder position: " + ex.Message, "PositionReadout", LogPriority.WARNING)
+        End Try
+
+    End Sub
+
+    Private Sub PositionReadout_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        getPositions()
+    End Sub
+End Class

@@ -1,0 +1,55 @@
+Partial Class SFSetupForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents GetMacroUpButton As System.Windows.Forms.Button
+    Friend WithEvents FSlowSlewSpeedTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents FFastSlewSpeedTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents FJoystickSpeedTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents SJoystickSpeedTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents SJoystickDeadbandTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents SJoystickCenterTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents FJoystickRangeTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents Label46 As System.Windows.Forms.Label
+    Friend WithEvents FJoystickDeadbandTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents Label47 As System.Windows.Forms.Label
+    Friend WithEvents FJoystickCenterTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents Label53 As System.Windows.Forms.Label
+    Friend WithEvents EnableMacroJoystickButton As System.Windows.Forms.Button
+    Friend WithEvents SJoystickRangeTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents TestTopsideJoystickButton As System.Windows.Forms.Button
+    Friend WithEvents EnableTooltipsCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents InterpolateSlotEndNumberBox As System.Windows.Forms.NumericUpDown
+    Friend WithEvents InterpolateStartSlotNumberBox As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label58 As System.Windows.Forms.Label
+    Friend WithEvents Label57 As System.Windows.Forms.Label
+    Friend WithEvents Label56 As System.Windows.Forms.Label
+    Friend WithEvents Label54 As System.Windows.Forms.Label
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents Label59 As System.Windows.Forms.Label
+    Friend WithEvents InterlockErrorStringTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents MacroPosUNumbers As System.Windows.Forms.NumericUpDown
+    Friend WithEvents MoveMacroUButton As System.Windows.Forms.Button
+    Friend WithEvents InterpolateEnableCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents MoveCassetteInterpolateEndButton As System.Windows.Forms.Button
+    Friend WithEvents MoveCassetteInterpolateStartButton As System.Windows.Forms.Button
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents InterpolateEndTNumbers As System.Windows.Forms.NumericUpDown
+    Friend WithEvents InterpolateEndRNumbers As System.Windows.Forms.NumericUpDown
+    Friend WithEvents InterpolateStartTNumbers As System.Windows.Forms.NumericUpDown
+    Friend WithEvents InterpolateStartRNumbers As System.Windows.Forms.NumericUpDown
+    Friend WithEvents WaferSpacingNumbers As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Wafer1ZNumbers As System.Windows.Forms.NumericUpDown
+    Friend WithEvents StrokeNumbers As System.Windows.Forms.NumericUpDown
+    Friend WithEvents InvertedWafer1ZNumbers As System.Windows.Forms.NumericUpDown
+    Friend WithEvents InvertedStrokeNumbers As System.Windows.Forms.NumericUpDown
+End Class

@@ -1,0 +1,53 @@
+Partial Class SFSetupForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents WaitBeforeMacroCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ChangeUserPasswordButton As System.Windows.Forms.Button
+    Friend WithEvents ChangeAdminPasswordButton As System.Windows.Forms.Button
+    Friend WithEvents Label62 As System.Windows.Forms.Label
+    Friend WithEvents LogMessageDisplayIntervalTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents EnableContinuousOperationCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ButtonClickerCheckbox As System.Windows.Forms.CheckBox
+    Friend WithEvents ReverseLoadOrderCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ThrowErrorOnMissingWaferCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents PauseOnVacantSlotCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents Label72 As System.Windows.Forms.Label
+    Friend WithEvents FontSizeTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents Label73 As System.Windows.Forms.Label
+    Friend WithEvents CheckCassetteIntervalTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents SelectedSlotColorButton As System.Windows.Forms.Button
+    Friend WithEvents MacroOnlySlotColorButton As System.Windows.Forms.Button
+    Friend WithEvents Label74 As System.Windows.Forms.Label
+    Friend WithEvents Label86 As System.Windows.Forms.Label
+    Friend WithEvents Label75 As System.Windows.Forms.Label
+    Friend WithEvents StageOnlySlotColorButton As System.Windows.Forms.Button
+    Friend WithEvents Label76 As System.Windows.Forms.Label
+    Friend WithEvents Label85 As System.Windows.Forms.Label
+    Friend WithEvents Label79 As System.Windows.Forms.Label
+    Friend WithEvents OnMacroSlotColorButton As System.Windows.Forms.Button
+    Friend WithEvents Label80 As System.Windows.Forms.Label
+    Friend WithEvents Label84 As System.Windows.Forms.Label
+    Friend WithEvents Label81 As System.Windows.Forms.Label
+    Friend WithEvents OnStageSlotColorButton As System.Windows.Forms.Button
+    Friend WithEvents VacantSlotColorButton As System.Windows.Forms.Button
+    Friend WithEvents Label83 As System.Windows.Forms.Label
+    Friend WithEvents SkippedSlotColorButton As System.Windows.Forms.Button
+    Friend WithEvents ErrorSlotColorButton As System.Windows.Forms.Button
+    Friend WithEvents InProcessSlotColorButton As System.Windows.Forms.Button
+    Friend WithEvents CompletedSlotColorButton As System.Windows.Forms.Button
+    Friend WithEvents MapperSpeedNumbers As System.Windows.Forms.NumericUpDown
+    Friend WithEvents MapperMarginNumbers As System.Windows.Forms.NumericUpDown
+    Friend WithEvents MapperFirstWaferNumbers As System.Windows.Forms.NumericUpDown
+    Friend WithEvents MapperEndNumbers As System.Windows.Forms.NumericUpDown
+    Friend WithEvents MapperStartNumbers As System.Windows.Forms.NumericUpDown
+    Friend WithEvents UseInvertedPositionCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents UseInvertedPositionForGetPutCassetteButtons As System.Windows.Forms.CheckBox
+    Friend WithEvents Label82 As System.Windows.Forms.Label
+    Friend WithEvents UpDownIncrementTextBox3 As System.Windows.Forms.TextBox
+    Friend WithEvents InterlockPolarityCheckedListBox As System.Windows.Forms.CheckedListBox
+    Friend WithEvents PolarityAdjustmentLabel As System.Windows.Forms.Label
+    Friend WithEvents PolarityAdjustmentCaption2 As System.Windows.Forms.Label
+    Friend WithEvents PolarityAdjustmentCaption1 As System.Windows.Forms.Label
+    Friend WithEvents Label78 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,57 @@
+Partial Class SFSetupForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents RotateElevatorButton As System.Windows.Forms.Button
+    Friend WithEvents RotateStageButton As System.Windows.Forms.Button
+    Friend WithEvents InitRotationButton As System.Windows.Forms.Button
+    Friend WithEvents ElevatorControlGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents ElevatorLimitCycleButton As System.Windows.Forms.Button
+    Friend WithEvents ElevatorDownButton As System.Windows.Forms.Button
+    Friend WithEvents ElevatorStopButton As System.Windows.Forms.Button
+    Friend WithEvents ElevatorUpButton As System.Windows.Forms.Button
+    Friend WithEvents InitElevatorButton As System.Windows.Forms.Button
+    Friend WithEvents ElevatorLimitCycleComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents StageVacuumLabel As System.Windows.Forms.Label
+    Friend WithEvents CassetteSwitchLabel As System.Windows.Forms.Label
+    Friend WithEvents InitializeSystemButton As System.Windows.Forms.Button
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents MoveMacroTButton As System.Windows.Forms.Button
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents MoveMacroRButton As System.Windows.Forms.Button
+    Friend WithEvents MacroSettingsTab As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox13 As System.Windows.Forms.GroupBox
+    Friend WithEvents FlipMacroDown180Button As System.Windows.Forms.Button
+    Friend WithEvents FlipMacroUpButton As System.Windows.Forms.Button
+    Friend WithEvents GroupBox16 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents MacroZDownButton As System.Windows.Forms.Button
+    Friend WithEvents MacroZUpButton As System.Windows.Forms.Button
+    Friend WithEvents GroupBox17 As System.Windows.Forms.GroupBox
+    Friend WithEvents GreenlightFlipControlGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents MoveMacroFlipDownButton As System.Windows.Forms.Button
+    Friend WithEvents MoveMacroFlipUpButton As System.Windows.Forms.Button
+    Friend WithEvents InitializeMacroFlipButton As System.Windows.Forms.Button
+    Friend WithEvents GreenlightSpinControlGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents MacroSpinDownButton As System.Windows.Forms.Button
+    Friend WithEvents MacroSpinUpButton As System.Windows.Forms.Button
+    Friend WithEvents InitializeMacroSpinButton As System.Windows.Forms.Button
+    Friend WithEvents RotateMacroButton As System.Windows.Forms.Button
+    Friend WithEvents WaferSizeComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents CassetteSizeLabelTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents OutputsGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents EndEffectorVacSolenoidIOComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents Label66 As System.Windows.Forms.Label
+    Friend WithEvents StageVacSolenoidIOComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents Label67 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox20 As System.Windows.Forms.GroupBox
+    Friend WithEvents EndEffectorVacSensorIOComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents Label55 As System.Windows.Forms.Label
+    Friend WithEvents StageVacSensorIOComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents Label52 As System.Windows.Forms.Label
+    Friend WithEvents WaferSize8IOComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents Label51 As System.Windows.Forms.Label
+    Friend WithEvents WaferSize6IOComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents Label50 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,67 @@
+Partial Class SFSetupForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents WaferSize4IOComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents Label49 As System.Windows.Forms.Label
+    Friend WithEvents CassetteSwitchIOComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents WaferMapperSensorIOComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents Label48 As System.Windows.Forms.Label
+    Friend WithEvents WaferMapperSensorIOLocationLabel As System.Windows.Forms.Label
+    Friend WithEvents Label71 As System.Windows.Forms.Label
+    Friend WithEvents Label70 As System.Windows.Forms.Label
+    Friend WithEvents Label69 As System.Windows.Forms.Label
+    Friend WithEvents Label68 As System.Windows.Forms.Label
+    Friend WithEvents TSlewSpeedTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents Label77 As System.Windows.Forms.Label
+    Friend WithEvents SystemVacSensorIOComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents IOPasswordLabel As System.Windows.Forms.Label
+    Friend WithEvents IOPasswordTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents testMapperButton As System.Windows.Forms.Button
+    Friend WithEvents GroupBox25 As System.Windows.Forms.GroupBox
+    Friend WithEvents MapperSensorLabel As System.Windows.Forms.Label
+    Friend WithEvents EndEffectorVacuumLabel As System.Windows.Forms.Label
+    Friend WithEvents SystemVacuumLabel As System.Windows.Forms.Label
+    Friend WithEvents WaferSize8Label As System.Windows.Forms.Label
+    Friend WithEvents WaferSize6Label As System.Windows.Forms.Label
+    Friend WithEvents WaferSize4Label As System.Windows.Forms.Label
+    Friend WithEvents GroupBox10 As System.Windows.Forms.GroupBox
+    Friend WithEvents GetPutWaferSlotComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents Label89 As System.Windows.Forms.Label
+    Friend WithEvents PutWaferCassetteButton As System.Windows.Forms.Button
+    Friend WithEvents GetCassetteButton As System.Windows.Forms.Button
+    Friend WithEvents PutMacroDownButton As System.Windows.Forms.Button
+    Friend WithEvents GetMacroDownButton As System.Windows.Forms.Button
+    Friend WithEvents PutStageButton As System.Windows.Forms.Button
+    Friend WithEvents GetStageButton As System.Windows.Forms.Button
+    Friend WithEvents Label88 As System.Windows.Forms.Label
+    Friend WithEvents Label87 As System.Windows.Forms.Label
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents Label91 As System.Windows.Forms.Label
+    Friend WithEvents MapperEnableIOComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents WaferMapperEnableIOLocationLabel As System.Windows.Forms.Label
+    Friend WithEvents Label95 As System.Windows.Forms.Label
+    Friend WithEvents WaferSize5IOComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents Label94 As System.Windows.Forms.Label
+    Friend WithEvents WaferSize3IOComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents WaferSize5Label As System.Windows.Forms.Label
+    Friend WithEvents WaferSize3Label As System.Windows.Forms.Label
+    Friend WithEvents Label96 As System.Windows.Forms.Label
+    Friend WithEvents MapperLaserOnButton As System.Windows.Forms.Button
+    Friend WithEvents MapperLaserOffButton As System.Windows.Forms.Button
+    Friend WithEvents Label98 As System.Windows.Forms.Label
+    Friend WithEvents ElevatorTestSlewSpeedTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents MapperTestResultsTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents RMinusLimitLabel As System.Windows.Forms.Label
+    Friend WithEvents TPlusLimitLabel As System.Windows.Forms.Label
+    Friend WithEvents UPlusLimitLabel As System.Windows.Forms.Label
+    Friend WithEvents FMinusLimitLabel As System.Windows.Forms.Label
+    Friend WithEvents RPlusLimitLabel As System.Windows.Forms.Label
+    Friend WithEvents ElevatorMinusLimitLabel As System.Windows.Forms.Label
+    Friend WithEvents ElevatorPlusLimitLabel As System.Windows.Forms.Label
+    Friend WithEvents GetPositionRadioButton As System.Windows.Forms.RadioButton
+
+End Class

@@ -1,0 +1,59 @@
+Partial Class SFSetupForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PutPositionRadioButton As System.Windows.Forms.RadioButton
+    Friend WithEvents PositionInterlocksGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents DeleteSelectedInterlockButton As System.Windows.Forms.Button
+    Friend WithEvents AddNewInterlockButton As System.Windows.Forms.Button
+    Friend WithEvents InterlockPositionComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents InterlockIOComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents InterlockValueCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents PositionInterlocksDisplayListBox As System.Windows.Forms.ListBox
+    Friend WithEvents RobotPortComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents RMotorSettings As TorleLio.MotorSettings
+    Friend WithEvents ElevatorMotorSettings1 As TorleLio.ElevatorMotorSettings
+    Friend WithEvents SMotorSettings As TorleLio.MotorSettings
+    Friend WithEvents FMotorSettings As TorleLio.MotorSettings
+    Friend WithEvents UMotorSettings As TorleLio.MotorSettings
+    Friend WithEvents TMotorSettings As TorleLio.MotorSettings
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents MapPositionLabel As System.Windows.Forms.Label
+    Friend WithEvents MoveMapRButton As System.Windows.Forms.Button
+    Friend WithEvents UpPosZNumbers As System.Windows.Forms.NumericUpDown
+    Friend WithEvents DownPosZNumbers As System.Windows.Forms.NumericUpDown
+    Friend WithEvents RetractPosTNumbers As System.Windows.Forms.NumericUpDown
+    Friend WithEvents MacroPosTNumbers As System.Windows.Forms.NumericUpDown
+    Friend WithEvents CassettePosTNumbers As System.Windows.Forms.NumericUpDown
+    Friend WithEvents MapPosRNumbers As System.Windows.Forms.NumericUpDown
+    Friend WithEvents MacroPosRNumbers As System.Windows.Forms.NumericUpDown
+    Friend WithEvents StagePosRNumbers As System.Windows.Forms.NumericUpDown
+    Friend WithEvents CassettePosRNumbers As System.Windows.Forms.NumericUpDown
+    Friend WithEvents MacroDownPosNumbers As System.Windows.Forms.NumericUpDown
+    Friend WithEvents MacroUpPosNumbers As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label61 As System.Windows.Forms.Label
+    Friend WithEvents UpDownIncrementTextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents UpDownIncrementTextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label63 As System.Windows.Forms.Label
+    Friend WithEvents InterlockDescriptionTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents Label64 As System.Windows.Forms.Label
+    Friend WithEvents Label65 As System.Windows.Forms.Label
+    Friend WithEvents ShowAltSettingsConfigButton As System.Windows.Forms.Button
+    Friend WithEvents InterlockHardStopEnabledCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox11 As System.Windows.Forms.GroupBox
+    Friend WithEvents StatusErrorStringLabel As System.Windows.Forms.Label
+    Friend WithEvents StatusCancelledLabel As System.Windows.Forms.Label
+    Friend WithEvents StatusHadErrorLabel As System.Windows.Forms.Label
+    Friend WithEvents Label60 As System.Windows.Forms.Label
+    Friend WithEvents CheckCassetteSwitchesCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents FlipMacroDownButton As System.Windows.Forms.Button
+    Friend WithEvents MoveMacroFlipDown180Button As System.Windows.Forms.Button
+    Friend WithEvents PutMacroUpButton As System.Windows.Forms.Button
+
+End Class
