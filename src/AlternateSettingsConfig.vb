@@ -28,12 +28,12 @@ Class AlternateSettingsConfig
         ' selectedCassette is treated as bit flags, so several sensors can be listed. For example,
         ' Bar200mm plus Bar gives "200MM sensor, H-Bar sensor". A separator is added only when
         ' desc already has text.
-        If selectedCassette And Enums.CassetteSwitch.Bar200mm Then : desc &= "200MM sensor" : End If
-        If selectedCassette And Enums.CassetteSwitch.Bar150mm Then : If desc <> "" Then : desc &= ", " : End If : desc &= "150MM sensor" : End If
-        If selectedCassette And Enums.CassetteSwitch.Bar125mm Then : If desc <> "" Then : desc &= ", " : End If : desc &= "125MM sensor" : End If
-        If selectedCassette And Enums.CassetteSwitch.Bar100mm Then : If desc <> "" Then : desc &= ", " : End If : desc &= "100MM sensor" : End If
-        If selectedCassette And Enums.CassetteSwitch.Pin3inch Then : If desc <> "" Then : desc &= ", " : End If : desc &= "3 inch sensor" : End If
-        If selectedCassette And Enums.CassetteSwitch.Bar Then : If desc <> "" Then : desc &= ", " : End If : desc &= "H-Bar sensor" : End If
+        If selectedCassette And Enums.CassetteSwitch.S_8 Then : desc &= "200MM sensor" : End If
+        If selectedCassette And Enums.CassetteSwitch.S_6 Then : If desc <> "" Then : desc &= ", " : End If : desc &= "150MM sensor" : End If
+        If selectedCassette And Enums.CassetteSwitch.S_5 Then : If desc <> "" Then : desc &= ", " : End If : desc &= "125MM sensor" : End If
+        If selectedCassette And Enums.CassetteSwitch.S_4 Then : If desc <> "" Then : desc &= ", " : End If : desc &= "100MM sensor" : End If
+        If selectedCassette And Enums.CassetteSwitch.S_3 Then : If desc <> "" Then : desc &= ", " : End If : desc &= "3 inch sensor" : End If
+        If selectedCassette And Enums.CassetteSwitch.HBAR Then : If desc <> "" Then : desc &= ", " : End If : desc &= "H-Bar sensor" : End If
         CurrentCassetteSwitchesLabel.Text = "Current Cassette Switches: " & desc
         If selectedCassette < 0 Then MessageBox.Show("oops") : Return
 

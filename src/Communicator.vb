@@ -442,7 +442,7 @@ Public Class Communicator
             setupIO(configs.VacOutputs(v), ENUMS.IOType.output, False)
         Next
         setupIO(configs.SystemVacSensor, ENUMS.IOType.input, False)
-        setupIO(configs.DriveMinusLimit(ENUMS.Drive.VAC), ENUMS.IOType.input, True)
+        setupIO(configs.DriveMinusLimit(ENUMS.Drive.T), ENUMS.IOType.input, True)
     End Sub
 
     Sub setupCassetteIOs()

@@ -325,7 +325,7 @@ Public Class ConfigHelper
                 Try
 
                     Select Case Cp.command
-                        Case Enums.ThreadedCommand.MotorEnabledButton_CheckChanged
+                        Case Enums.ThreadedCommand.MotorEnabledCheckBox_CheckedChanged
                             MotorEnabledCheckBox_CheckedChanged(Cp.slot)
                         Case Enums.ThreadedCommand.MoveMotorToPosition
                             MoveMotorToPosition(Cp.d, Cp.p)
@@ -342,39 +342,39 @@ Public Class ConfigHelper
 
                         Case Enums.ThreadedCommand.InitializeDrive
                             InitializeDrive(Cp.d)
-                        Case Enums.ThreadedCommand.InitializeSystemButton
+                        Case Enums.ThreadedCommand.InitializeSystemButton_Click
                             InitializeSystemButton_Click()
-                        Case Enums.ThreadedCommand.SetupAllIOs
+                        Case Enums.ThreadedCommand.InitializeAllIOs
                             comm.setupAllIOs()
                         Case Enums.ThreadedCommand.PickUpMacro
                             PickUpMacro()
                         Case Enums.ThreadedCommand.PutDownMacro
                             ' flip180 is True only when p is UP.
                             PutDownMacro(Cp.p = Enums.Position.UP)
-                        Case Enums.ThreadedCommand.TestMapper
+                        Case Enums.ThreadedCommand.testMapperButton_Click
                             testMapperButton_Click()
-                        Case Enums.ThreadedCommand.GetStage
+                        Case Enums.ThreadedCommand.GetStageButton_Click
                             GetStageButton_Click()
-                        Case Enums.ThreadedCommand.PutStage
+                        Case Enums.ThreadedCommand.PutStageButton_Click
                             PutStageButton_Click()
-                        Case Enums.ThreadedCommand.GetMacro
+                        Case Enums.ThreadedCommand.GetMacroButton_Click
                             GetMacroButton_Click(Cp.p)
-                        Case Enums.ThreadedCommand.PutMacro
+                        Case Enums.ThreadedCommand.PutMacroButton_Click
                             PutMacroButton_Click(Cp.p)
-                        Case Enums.ThreadedCommand.GetCassette
+                        Case Enums.ThreadedCommand.GetCassetteButton_Click
                             ' Only the exact text "Inverted" selects the inverted position.
                             GetCassetteButton_Click(Cp.slot, Cp.someString = "Inverted")
-                        Case Enums.ThreadedCommand.PutCassette
+                        Case Enums.ThreadedCommand.PutWaferCassetteButton_Click
                             PutWaferCassetteButton_Click(Cp.slot, Cp.someString = "Inverted")
-                        Case Enums.ThreadedCommand.MoveToWafer
+                        Case Enums.ThreadedCommand.MoveToWaferButton_Click
                             MoveToWaferButton_Click(Cp.p, Cp.d, Cp.slot)
-                        Case Enums.ThreadedCommand.MoveCassetteT
+                        Case Enums.ThreadedCommand.MoveCassetteTButton_Click
                             MoveCassetteTButton_Click(Cp.p)
-                        Case Enums.ThreadedCommand.slewDirections
+                        Case Enums.ThreadedCommand.slewDirectionsCycle
                             slewDirectionsCycle(Cp.d, Cp.slot)
-                        Case Enums.ThreadedCommand.EnableMacroJoystick
+                        Case Enums.ThreadedCommand.EnableMacroJoystickButton_Click
                             EnableMacroJoystickButton_Click(Cp.p = Enums.Position.UP)
-                        Case Enums.ThreadedCommand.InterpolateMove
+                        Case Enums.ThreadedCommand.MoveInterpolateCassetteButton_Click
                             MoveInterpolateCassetteButton_Click(Cp.slot)
 
                     End Select
@@ -1120,25 +1120,25 @@ Public Class ConfigHelper
         configs.CassetteSwitchIO(1) = [Enum].Parse(GetType(Enums.IOLocation), CassetteSwitchIOComboBox.SelectedItem)
     End Sub
     Public Sub WaferSize3IOComboBox_SelectedIndexChanged(ByVal WaferSize3IOComboBox As ComboBox)
-        configs.CassetteSwitchIO(Enums.CassetteSwitch._3inch) = [Enum].Parse(GetType(Enums.IOLocation), WaferSize3IOComboBox.SelectedItem)
+        configs.CassetteSwitchIO(Enums.CassetteSwitch.S_3) = [Enum].Parse(GetType(Enums.IOLocation), WaferSize3IOComboBox.SelectedItem)
     End Sub
     Public Sub WaferSize4IOComboBox_SelectedIndexChanged(ByVal WaferSize4IOComboBox As ComboBox)
-        configs.CassetteSwitchIO(Enums.CassetteSwitch._4inch) = [Enum].Parse(GetType(Enums.IOLocation), WaferSize4IOComboBox.SelectedItem)
+        configs.CassetteSwitchIO(Enums.CassetteSwitch.S_4) = [Enum].Parse(GetType(Enums.IOLocation), WaferSize4IOComboBox.SelectedItem)
     End Sub
     Public Sub WaferSize5IOComboBox_SelectedIndexChanged(ByVal WaferSize5IOComboBox As ComboBox)
-        configs.CassetteSwitchIO(Enums.CassetteSwitch._150mm) = [Enum].Parse(GetType(Enums.IOLocation), WaferSize5IOComboBox.SelectedItem)
+        configs.CassetteSwitchIO(Enums.CassetteSwitch.S_5) = [Enum].Parse(GetType(Enums.IOLocation), WaferSize5IOComboBox.SelectedItem)
     End Sub
     Public Sub WaferSize6IOComboBox_SelectedIndexChanged(ByVal WaferSize6IOComboBox As ComboBox)
-        configs.CassetteSwitchIO(Enums.CassetteSwitch._6inch) = [Enum].Parse(GetType(Enums.IOLocation), WaferSize6IOComboBox.SelectedItem)
+        configs.CassetteSwitchIO(Enums.CassetteSwitch.S_6) = [Enum].Parse(GetType(Enums.IOLocation), WaferSize6IOComboBox.SelectedItem)
     End Sub
     Public Sub WaferSize8IOComboBox_SelectedIndexChanged(ByVal WaferSize8IOComboBox As ComboBox)
-        configs.CassetteSwitchIO(Enums.CassetteSwitch._8inch) = [Enum].Parse(GetType(Enums.IOLocation), WaferSize8IOComboBox.SelectedItem)
+        configs.CassetteSwitchIO(Enums.CassetteSwitch.S_8) = [Enum].Parse(GetType(Enums.IOLocation), WaferSize8IOComboBox.SelectedItem)
     End Sub
     Public Sub StageVacSensorIOComboBox_SelectedIndexChanged(ByVal StageVacSensorIOComboBox As ComboBox)
         configs.VacInputs(Enums.Vac.Stage) = [Enum].Parse(GetType(Enums.IOLocation), StageVacSensorIOComboBox.SelectedItem)
     End Sub
     Public Sub EndEffectorVacSensorIOComboBox_SelectedIndexChanged(ByVal EndEffectorVacSensorIOComboBox As ComboBox)
-        configs.VacInputs(Enums.Vac.EndEffector) = [Enum].Parse(GetType(Enums.IOLocation), EndEffectorVacSensorIOComboBox.SelectedItem)
+        configs.VacInputs(Enums.Vac.End_effector) = [Enum].Parse(GetType(Enums.IOLocation), EndEffectorVacSensorIOComboBox.SelectedItem)
     End Sub
     Public Sub WaferMapperSensorIOComboBox_SelectedIndexChanged(ByVal WaferMapperSensorIOComboBox As ComboBox)
         configs.mapper_sensor_io = [Enum].Parse(GetType(Enums.IOLocation), WaferMapperSensorIOComboBox.SelectedItem)
@@ -1150,7 +1150,7 @@ Public Class ConfigHelper
         configs.VacOutputs(Enums.Vac.Stage) = [Enum].Parse(GetType(Enums.IOLocation), StageVacSolenoidIOComboBox.SelectedItem)
     End Sub
     Public Sub EndEffectorVacSolenoidIOComboBox_SelectedIndexChanged(ByVal EndEffectorVacSolenoidIOComboBox As ComboBox)
-        configs.VacOutputs(Enums.Vac.EndEffector) = [Enum].Parse(GetType(Enums.IOLocation), EndEffectorVacSolenoidIOComboBox.SelectedItem)
+        configs.VacOutputs(Enums.Vac.End_effector) = [Enum].Parse(GetType(Enums.IOLocation), EndEffectorVacSolenoidIOComboBox.SelectedItem)
     End Sub
     Public Sub SystemVacSensorIOComboBox_SelectedIndexChanged(ByVal SystemVacSensorIOComboBox As ComboBox)
         configs.SystemVacSensor = [Enum].Parse(GetType(Enums.IOLocation), SystemVacSensorIOComboBox.SelectedItem)

@@ -33,23 +33,11 @@ Partial Public Class Core
     'User Control and Options
     Public admin As Boolean = False
     Public IsPaused As Boolean = False
-    Dim isRehoming As Boolean = False
+    Friend isRehoming As Boolean = False
 
     Private UserOptions() As String
 
     'Events that are raised to submit information to the interface
-    Public Delegate Sub EnableStartCassetteButtonEventHandler(ByVal enable As Boolean)
-    Public Delegate Sub EnableSizeSelectionEventHandler(ByVal state As Boolean)
-    Public Delegate Sub CassetteSizeUpdateEventHandler(ByVal size As Enums.CassetteSwitch)
-    Public Delegate Sub EnableSetupPanelEventHandler(ByVal state As Boolean)
-    Public Delegate Sub EnableManualMacroEventHandler(ByVal macro As Enums.Macros, ByVal enable As Boolean)
-    Public Delegate Sub CassetteCycleRunningChangedEventHandler(ByVal value As Boolean)
-    Public Delegate Sub NowHomingEventHandler(ByVal homing As Boolean, ByVal selectWaferSize As Boolean)
-    Public Delegate Sub CheckCheckBoxEventHandler(ByVal Name As String, ByVal checked As Boolean)
-    Public Delegate Sub EnableCheckBoxEventHandler(ByVal Name As String, ByVal enable As Boolean)
-    Public Delegate Sub SetCheckboxTextEventHandler(ByVal Name As String, ByVal text As String)
-    Public Delegate Sub SetCheckboxColorEventHandler(ByVal Name As String, ByVal color As Color)
-    Public Delegate Sub DoneShuttingDownEventHandler()
 
     Public Event EnableStartCassetteButton As EnableStartCassetteButtonEventHandler
     Public Event EnableSizeSelection As EnableSizeSelectionEventHandler
@@ -63,33 +51,6 @@ Partial Public Class Core
     Public Event SetCheckboxText As SetCheckboxTextEventHandler
     Public Event SetCheckboxColor As SetCheckboxColorEventHandler
     Public Event DoneShuttingDown As DoneShuttingDownEventHandler
-
-    'Context menus
-    Public ButtonContextMenu1 As New ContextMenuStrip
-    Public ButtonContextMenu2 As New ContextMenuStrip
-    Public ButtonContextMenu3 As New ContextMenuStrip
-    Public ButtonContextMenu4 As New ContextMenuStrip
-    Public ButtonContextMenu5 As New ContextMenuStrip
-    Public ButtonContextMenu6 As New ContextMenuStrip
-    Public ButtonContextMenu7 As New ContextMenuStrip
-    Public ButtonContextMenu8 As New ContextMenuStrip
-    Public ButtonContextMenu9 As New ContextMenuStrip
-    Public ButtonContextMenu10 As New ContextMenuStrip
-    Public ButtonContextMenu11 As New ContextMenuStrip
-    Public ButtonContextMenu12 As New ContextMenuStrip
-    Public ButtonContextMenu13 As New ContextMenuStrip
-    Public ButtonContextMenu14 As New ContextMenuStrip
-    Public ButtonContextMenu15 As New ContextMenuStrip
-    Public ButtonContextMenu16 As New ContextMenuStrip
-    Public ButtonContextMenu17 As New ContextMenuStrip
-    Public ButtonContextMenu18 As New ContextMenuStrip
-    Public ButtonContextMenu19 As New ContextMenuStrip
-    Public ButtonContextMenu20 As New ContextMenuStrip
-    Public ButtonContextMenu21 As New ContextMenuStrip
-    Public ButtonContextMenu22 As New ContextMenuStrip
-    Public ButtonContextMenu23 As New ContextMenuStrip
-    Public ButtonContextMenu24 As New ContextMenuStrip
-    Public ButtonContextMenu25 As New ContextMenuStrip
 
     Sub New()
         configs = New Configuration

@@ -44,9 +44,9 @@ Partial Public Class Core
                     Select Case WaferOnMacro.getNextOperation
                         Case Wafer.waferOperation.InitialMacro
                             handleInitialMacro(WaferOnMacro)
-                        Case Wafer.waferOperation.TopMacro
+                        Case Wafer.waferOperation.TopsideMacro
                             handleTopsideInspection(WaferOnMacro)
-                        Case Wafer.waferOperation.BottomMacro
+                        Case Wafer.waferOperation.BacksideMacro
                             handleBacksideInspection(WaferOnMacro)
                         Case Else
                             Threading.Thread.Sleep(250)

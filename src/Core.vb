@@ -24,31 +24,31 @@ Partial Public Class Core
     ''' WithEvents lets Handles clauses bind to these menus. Assigning a new menu to one of them
     ''' moves those handlers from the old menu to the new one.
     ''' </summary>
-    Public WithEvents ButtonContextMenu1 As ContextMenuStrip
-    Public WithEvents ButtonContextMenu2 As ContextMenuStrip
-    Public WithEvents ButtonContextMenu3 As ContextMenuStrip
-    Public WithEvents ButtonContextMenu4 As ContextMenuStrip
-    Public WithEvents ButtonContextMenu5 As ContextMenuStrip
-    Public WithEvents ButtonContextMenu6 As ContextMenuStrip
-    Public WithEvents ButtonContextMenu7 As ContextMenuStrip
-    Public WithEvents ButtonContextMenu8 As ContextMenuStrip
-    Public WithEvents ButtonContextMenu9 As ContextMenuStrip
-    Public WithEvents ButtonContextMenu10 As ContextMenuStrip
-    Public WithEvents ButtonContextMenu11 As ContextMenuStrip
-    Public WithEvents ButtonContextMenu12 As ContextMenuStrip
-    Public WithEvents ButtonContextMenu13 As ContextMenuStrip
-    Public WithEvents ButtonContextMenu14 As ContextMenuStrip
-    Public WithEvents ButtonContextMenu15 As ContextMenuStrip
-    Public WithEvents ButtonContextMenu16 As ContextMenuStrip
-    Public WithEvents ButtonContextMenu17 As ContextMenuStrip
-    Public WithEvents ButtonContextMenu18 As ContextMenuStrip
-    Public WithEvents ButtonContextMenu19 As ContextMenuStrip
-    Public WithEvents ButtonContextMenu20 As ContextMenuStrip
-    Public WithEvents ButtonContextMenu21 As ContextMenuStrip
-    Public WithEvents ButtonContextMenu22 As ContextMenuStrip
-    Public WithEvents ButtonContextMenu23 As ContextMenuStrip
-    Public WithEvents ButtonContextMenu24 As ContextMenuStrip
-    Public WithEvents ButtonContextMenu25 As ContextMenuStrip
+    Public WithEvents ButtonContextMenu1 As New ContextMenuStrip
+    Public WithEvents ButtonContextMenu2 As New ContextMenuStrip
+    Public WithEvents ButtonContextMenu3 As New ContextMenuStrip
+    Public WithEvents ButtonContextMenu4 As New ContextMenuStrip
+    Public WithEvents ButtonContextMenu5 As New ContextMenuStrip
+    Public WithEvents ButtonContextMenu6 As New ContextMenuStrip
+    Public WithEvents ButtonContextMenu7 As New ContextMenuStrip
+    Public WithEvents ButtonContextMenu8 As New ContextMenuStrip
+    Public WithEvents ButtonContextMenu9 As New ContextMenuStrip
+    Public WithEvents ButtonContextMenu10 As New ContextMenuStrip
+    Public WithEvents ButtonContextMenu11 As New ContextMenuStrip
+    Public WithEvents ButtonContextMenu12 As New ContextMenuStrip
+    Public WithEvents ButtonContextMenu13 As New ContextMenuStrip
+    Public WithEvents ButtonContextMenu14 As New ContextMenuStrip
+    Public WithEvents ButtonContextMenu15 As New ContextMenuStrip
+    Public WithEvents ButtonContextMenu16 As New ContextMenuStrip
+    Public WithEvents ButtonContextMenu17 As New ContextMenuStrip
+    Public WithEvents ButtonContextMenu18 As New ContextMenuStrip
+    Public WithEvents ButtonContextMenu19 As New ContextMenuStrip
+    Public WithEvents ButtonContextMenu20 As New ContextMenuStrip
+    Public WithEvents ButtonContextMenu21 As New ContextMenuStrip
+    Public WithEvents ButtonContextMenu22 As New ContextMenuStrip
+    Public WithEvents ButtonContextMenu23 As New ContextMenuStrip
+    Public WithEvents ButtonContextMenu24 As New ContextMenuStrip
+    Public WithEvents ButtonContextMenu25 As New ContextMenuStrip
     Public InProcessButtonContextMenu As ContextMenuStrip
     Private RobotThread As Thread
     Private MacroThread As Thread

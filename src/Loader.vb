@@ -854,7 +854,7 @@ Public Class Loader
             ' finishMove means the switch was not reached.
             comm.setupIO(configs.DriveMinusLimit(Enums.Drive.T), Enums.IOType.minus_limit, True, False)
             ctl.SlewDrive(Enums.Drive.T, configs.tSlewSpeed)
-            If Not ctl.finishMove(Enums.Drive.T) Then
+            If Not ctl.finishMove(Enums.Drive.T, -1) Then
                 ctl.StopDrive(Enums.Drive.T)
                 status.ErrorString = "Did not see position verification switch."
                 status.HadError = True
@@ -907,7 +907,7 @@ Public Class Loader
         ctl.moveDrivetoOffset(d, configs.MapperStartHeight(configs.CurrentCassette)(configs.altSettingsIndex), True)
         ctl.MoveDrive(Enums.Drive.U, Enums.Position.UP, False, False)
         ctl.finishMove(Enums.Drive.R, Enums.Position.MAPPING, 30000)
-        ctl.finishMove(d)
+        ctl.finishMove(d, -1)
 
         If comm.checkInterlocks(Enums.Position.MAPPING, status) Then
             status.ErrorString = "Interlock failure: " + status.ErrorString
@@ -1010,7 +1010,7 @@ Public Class Loader
             ' gives speed 10; with an E speed of 50, middleState is 0.2. Readings 1000 and 1008
             ' scale to 20 and 20.16, so they join one segment. A non-numeric E speed setting
             ' throws here, outside the Try blocks.
-            middleState = speed / Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.MotionParams.SPEED))
+            middleState = speed / Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.VM))
             waferRegions = New ArrayList
             waferSegment = New ArrayList
 
@@ -1023,13 +1023,13 @@ Public Class Loader
                         Dim dev As Double
                         dev = Double.Parse(Value)
                         If waferSegment.Count < 1 Then
-                            waferSegment.Add(dev / Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.MotionParams.SPEED)))
-                        ElseIf Math.Abs(waferSegment(waferSegment.Count - 1) - (dev / Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.MotionParams.SPEED)))) < middleState Then
-                            waferSegment.Add(dev / Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.MotionParams.SPEED)))
+                            waferSegment.Add(dev / Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.VM)))
+                        ElseIf Math.Abs(waferSegment(waferSegment.Count - 1) - (dev / Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.VM)))) < middleState Then
+                            waferSegment.Add(dev / Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.VM)))
                         Else
                             waferRegions.Add(waferSegment)
                             waferSegment = New ArrayList
-                            waferSegment.Add(dev / Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.MotionParams.SPEED)))
+                            waferSegment.Add(dev / Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.VM)))
                         End If
                     Catch ex As Exception
                         logs.log("Exception while figureing out number ranges: " + ex.Message, "Loader", Enums.LogPriority.WARNING)
@@ -1050,8 +1050,8 @@ Public Class Loader
             ' widened by the error margin and scaled by the E speed like the segments. Example:
             ' first 1000, spacing 200, margin 30, E speed 50 give slot 2 the window 15.4 to 16.6.
             topSpot = configs.MapperFirstWafer(configs.CurrentCassette)(configs.altSettingsIndex) - ((configs.ElevatorWaferSpacing(configs.CurrentCassette)(configs.altSettingsIndex)) * (slot - 1))
-            high = (topSpot + configs.MapperErrorMargin(configs.CurrentCassette)(configs.altSettingsIndex)) / Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.MotionParams.SPEED))
-            low = (topSpot - configs.MapperErrorMargin(configs.CurrentCassette)(configs.altSettingsIndex)) / Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.MotionParams.SPEED))
+            high = (topSpot + configs.MapperErrorMargin(configs.CurrentCassette)(configs.altSettingsIndex)) / Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.VM))
+            low = (topSpot - configs.MapperErrorMargin(configs.CurrentCassette)(configs.altSettingsIndex)) / Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.VM))
 
             passedMiddle = False
 
@@ -1068,8 +1068,8 @@ Public Class Loader
                     slot += 1
 
                     topSpot = configs.MapperFirstWafer(configs.CurrentCassette)(configs.altSettingsIndex) - ((configs.ElevatorWaferSpacing(configs.CurrentCassette)(configs.altSettingsIndex)) * (slot - 1))
-                    high = (topSpot + configs.MapperErrorMargin(configs.CurrentCassette)(configs.altSettingsIndex)) / Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.MotionParams.SPEED))
-                    low = (topSpot - configs.MapperErrorMargin(configs.CurrentCassette)(configs.altSettingsIndex)) / Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.MotionParams.SPEED))
+                    high = (topSpot + configs.MapperErrorMargin(configs.CurrentCassette)(configs.altSettingsIndex)) / Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.VM))
+                    low = (topSpot - configs.MapperErrorMargin(configs.CurrentCassette)(configs.altSettingsIndex)) / Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.VM))
                     passedMiddle = False
                 End While
 
@@ -1098,8 +1098,8 @@ Public Class Loader
                 slot += 1
 
                 topSpot = configs.MapperFirstWafer(configs.CurrentCassette)(configs.altSettingsIndex) - ((configs.ElevatorWaferSpacing(configs.CurrentCassette)(configs.altSettingsIndex)) * (slot - 1))
-                high = (topSpot + configs.MapperErrorMargin(configs.CurrentCassette)(configs.altSettingsIndex)) / Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.MotionParams.SPEED))
-                low = (topSpot - configs.MapperErrorMargin(configs.CurrentCassette)(configs.altSettingsIndex)) / Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.MotionParams.SPEED))
+                high = (topSpot + configs.MapperErrorMargin(configs.CurrentCassette)(configs.altSettingsIndex)) / Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.VM))
+                low = (topSpot - configs.MapperErrorMargin(configs.CurrentCassette)(configs.altSettingsIndex)) / Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.VM))
                 passedMiddle = False
             End While
         End If

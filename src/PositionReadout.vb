@@ -85,17 +85,17 @@ Public Class PositionReadout
                     pos = comm.readLongVariable(d, "P")
                 End If
                 Select Case d
-                    Case Drive.E
+                    Case Drive.T
                         EndEffectorPositionTextBox.Text = pos.ToString
-                    Case Drive.P
+                    Case Drive.R
                         RotationPositionTextBox.Text = pos.ToString
-                    Case Drive.Z
+                    Case Drive.U
                         UpDownZPositionTextBox.Text = pos.ToString
                     Case Drive.S
                         MacroSpinCountsTextBox.Text = pos.ToString
-                    Case Drive.T
+                    Case Drive.F
                         MacroFlipCountsTextBox.Text = pos.ToString
-                    Case Drive.U
+                    Case Drive.E
                         CassetteElevatorPositionTextBox.Text = pos.ToString
                 End Select
             Catch ex As Exception

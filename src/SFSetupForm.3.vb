@@ -34,7 +34,7 @@ Partial Public Class SFSetupForm
         If Not helper.configs.CurrentCassette = Enums.CassetteSwitch.none Then
 
             'lets just make sure that what the user is looking at matches with their current selection.
-            CassetteSelectionComboBox.SelectedIndex = helper.configs.altSettingsIndex
+            WaferSizeComboBox.SelectedIndex = helper.configs.altSettingsIndex
 
             ' Then, we populate the relevant elevator cassette settings.
             WaferSpacingNumbers.Value = helper.configs.ElevatorWaferSpacing(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(0, 5))
@@ -420,7 +420,7 @@ Partial Public Class SFSetupForm
     Private Sub StartCycleButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StartCycleButton.Click
         ' The cycle receives its position sequence as comma-separated enum names, here
         ' "STAGE,CASSETTE,MACRO", so the order of this list is the visiting order passed on.
-        helper.runThreadedCommand(Enums.ThreadedCommand.automate, 0, Enums.Drive.R, Enums.Position.CASSETTE, String.Join(",", {Enums.Position.STAGE.ToString, Enums.Position.CASSETTE.ToString, Enums.Position.MACRO.ToString}))
+        helper.runThreadedCommand(Enums.ThreadedCommand.MovePositionsCycle, 0, Enums.Drive.R, Enums.Position.CASSETTE, String.Join(",", {Enums.Position.STAGE.ToString, Enums.Position.CASSETTE.ToString, Enums.Position.MACRO.ToString}))
 
     End Sub
 

@@ -1038,5 +1038,18 @@ Partial Class SFSetupForm
         Me.ShowAltSettingsConfigButton.Name = "ShowAltSettingsConfigButton"
         Me.ShowAltSettingsConfigButton.Size = New System.Drawing.Size(102, 35)
         Me.ShowAltSettingsConfigButton.TabIndex = 48
+        '
+        'ShowRobotPositionsButton
+        '
+        Me.ShowRobotPositionsButton = New System.Windows.Forms.Button()
+        Me.ShowRobotPositionsButton.Location = New System.Drawing.Point(7, 486)
+        Me.ShowRobotPositionsButton.Name = "ShowRobotPositionsButton"
+        Me.ShowRobotPositionsButton.Size = New System.Drawing.Size(130, 23)
+        Me.ShowRobotPositionsButton.TabIndex = 21
+        Me.ShowRobotPositionsButton.Text = "Show Robot Positions"
+        Me.ToolTip1.SetToolTip(Me.ShowRobotPositionsButton, "Opens a window that reads the current position of each drive.")
+        Me.ShowRobotPositionsButton.UseVisualStyleBackColor = True
+        Me.PositionsTab.Controls.Add(Me.ShowRobotPositionsButton)
     End Sub
+    Friend WithEvents ShowRobotPositionsButton As System.Windows.Forms.Button
 End Class

@@ -284,7 +284,7 @@ Partial Public Class SFSetupForm
     End Sub
 
 
-    Private Sub ShowRobotPositionsButton_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ShowRobotPositionsButton_Click(sender As System.Object, e As System.EventArgs) Handles ShowRobotPositionsButton.Click
         helper.ShowPositionReadout()
     End Sub
     ''' <summary>
