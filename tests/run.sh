@@ -5,8 +5,10 @@ set -uo pipefail
 cd "$(dirname "$0")/.."
 export LANG=C LC_ALL=C MONO_IOMAP=all
 dotnet build tests/TorleLio.Tests.vbproj -nologo -v q || exit 1
+dotnet build stubs/HandlerStandIn -nologo -v q || exit 1
+gcc -shared -fPIC -o stubs/serialfix.so stubs/serialfix.c -ldl || exit 1
 out=$(mktemp)
-xvfb-run -a -s "-screen 0 1280x1024x24" mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe \
+xvfb-run -a -s "-screen 0 1280x1024x24" env LD_PRELOAD="$PWD/stubs/serialfix.so" mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe \
     tests/bin/Debug/net48/TorleLio.Tests.dll -parallel none "$@" 2>&1 | tee "$out"
 line=$(grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" "$out" | tail -n 1)
 total=$(sed -E 's/.*Total: ([0-9]+).*/\1/' <<<"$line"); errors=$(sed -E 's/.*Errors: ([0-9]+).*/\1/' <<<"$line")
