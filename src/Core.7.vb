@@ -295,7 +295,13 @@ Partial Public Class Core
         End If
         pathToHelpFile = pathToHelpFile + "ExclusionMacroManual.pdf"
 
-        Process.Start(pathToHelpFile)
+        ' Mono's Process.Start runs programs only and opens no document, so on Linux the file goes
+        ' to the desktop's opener, xdg-open, with its separators turned round.
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Process.Start("xdg-open", """" & pathToHelpFile.Replace("\", "/") & """")
+        Else
+            Process.Start(pathToHelpFile)
+        End If
     End Sub
 
 
