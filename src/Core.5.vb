@@ -291,6 +291,7 @@ Partial Public Class Core
             retry = True
         End While
         If Quit = True Or shutdown = True Then
+            system = False
             Exit Sub
         End If
         Try

@@ -71,27 +71,18 @@ Public Class Wafer
     End Function
 
     ''' <summary>
-    ''' After a pending backside stage pass, both macro sides are requested again and their
-    ''' completion cleared, so the wafer goes back for another macro round. The initial macro
-    ''' repeats only if it was requested.
+    ''' A pending backside stage pass comes first (the wafer lies flipped); any other pass is the
+    ''' topside one. Either way the wafer is next fetched from the stage.
     ''' </summary>
     Public Sub stageInspectionFinished()
         StageFinished = True
         If operationRequested(CInt(waferOperation.BacksideStage)) And Not operationCompleted(CInt(waferOperation.BacksideStage)) Then
             operationCompleted(CInt(waferOperation.BacksideStage)) = True
-            operationCompleted(CInt(waferOperation.TopsideMacro)) = False
-            operationCompleted(CInt(waferOperation.BacksideMacro)) = False
-            operationRequested(CInt(waferOperation.TopsideMacro)) = True
-            operationRequested(CInt(waferOperation.BacksideMacro)) = True
-            If operationRequested(CInt(waferOperation.InitialMacro)) Then
-                operationCompleted(CInt(waferOperation.InitialMacro)) = False
-            End If
         Else
-            ' Any other finish counts the initial macro as done, even when it was never requested.
-            operationCompleted(CInt(waferOperation.InitialMacro)) = True
+            operationCompleted(CInt(waferOperation.TopsideStage)) = True
         End If
-        ' Cleared in both branches, so a requested PutMacro becomes pending again.
-        operationCompleted(CInt(waferOperation.PutMacro)) = False
+        ' Cleared in both branches, so each stage pass ends with its own GetStage.
+        operationCompleted(CInt(waferOperation.GetStage)) = False
     End Sub
 
     ''' <summary>
@@ -261,11 +252,10 @@ Public Class Wafer
                                                               waferOperation.PutCassette}
             If operationRequested(CInt(i)) And Not operationCompleted(CInt(i)) Then
                 If (i = waferOperation.PutMacro) Then
-                    ' Once the stage inspection has finished, the wafer returns to the macro only
-                    ' after the backside stage is complete. Otherwise it is first fetched from the
-                    ' stage.
+                    ' Once a stage inspection has finished, the wafer returns to the macro only
+                    ' after it has been fetched from the stage.
                     If StageFinished Then
-                        If operationCompleted(CInt(waferOperation.BacksideStage)) Then
+                        If operationCompleted(CInt(waferOperation.GetStage)) Then
                             StageFinished = False
                             Return i
                         Else
@@ -289,12 +279,13 @@ Public Class Wafer
                         Return i
                     End If
                 ElseIf (i = waferOperation.TopsideStage) Then
-                    ' A finished topside stage pass sends the wafer back through the macro, so the
-                    ' macro put, get and backside completions are reset.
+                    ' A finished backside pass sends the wafer back through the macro (to turn it
+                    ' over) and onto the stage again, so the macro put and get and the stage put
+                    ' completions are reset.
                     If StageFinished Then
                         operationCompleted(CInt(waferOperation.PutMacro)) = False
                         operationCompleted(CInt(waferOperation.GetMacro)) = False
-                        operationCompleted(CInt(waferOperation.BacksideMacro)) = False
+                        operationCompleted(CInt(waferOperation.PutStage)) = False
                         Return waferOperation.GetStage
                     Else
                         Return waferOperation.None
