@@ -481,6 +481,8 @@ Public Class Communicator
         If states(3) = 0 Then toRet += 4
         If states(4) = 0 Then toRet += 2
         If states(5) = 0 Then toRet += 1
+        ' No switch pressed is no cassette, which the callers know as -1.
+        If toRet = ENUMS.CassetteSwitch.NONE Then toRet = -1
         Return toRet
     End Function
 #End Region
