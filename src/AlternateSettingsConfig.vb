@@ -163,10 +163,10 @@ Class AlternateSettingsConfig
     End Sub
 
     Private Sub DeleteButton_Click(sender As Object, e As EventArgs) Handles DeleteButton.Click
-        Dim ind As Integer = helper.configs.altSettingsIndex
+        Dim ind As Integer = config2.currentAltSettings(selectedCassette)
         ' Each entry above ind moves down one place, overwriting ind. The old last entry is left
         ' duplicated and drops out when numberSettings is decremented below.
-        For j As Integer = ind To helper.configs.numberSettings(selectedCassette) - 1
+        For j As Integer = ind To config2.numberSettings(selectedCassette) - 1
             For k As Integer = 1 To 25
                 config2.validSlotNumbers(selectedCassette, k)(j) = config2.validSlotNumbers(selectedCassette, k)(j + 1)
             Next
@@ -194,6 +194,8 @@ Class AlternateSettingsConfig
         ' and 2.
         If config2.numberSettings(selectedCassette) > 0 Then
             config2.numberSettings(selectedCassette) -= 1
+            ' Cut to the new count, so that a setting added next is a fresh copy.
+            config2.setupNumberSettingValues(config2.numberSettings(selectedCassette), selectedCassette, 0)
             If config2.currentAltSettings(selectedCassette) > config2.numberSettings(selectedCassette) Then
                 config2.currentAltSettings(selectedCassette) -= 1
             End If

@@ -692,6 +692,8 @@ Public Class ConfigHelper
 
     Public Sub UpdateWaferHeight()
         Dim Height As Integer
+        ' A cassette of -1 has not been read yet, so there is no height to show.
+        If configs.CurrentCassette < 0 Then Exit Sub
         If CurrentlyUsingGetPosition Then
             Height = configs.getWaferGetHeight(currentlySelectedWaferSlot, configs.CurrentCassette, configs.altSettingsIndex, CurrentlyUsingInvertedPosition)
         Else

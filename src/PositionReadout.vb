@@ -34,6 +34,8 @@ Public Class PositionReadout
         End SyncLock
         If Not running Then
             Dim checkThread As New Threading.Thread(AddressOf getPositionsContinuous)
+            ' A readout left updating must not keep the program from ending once its windows close.
+            checkThread.IsBackground = True
             checkThread.Start()
         End If
     End Sub

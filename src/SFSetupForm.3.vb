@@ -31,7 +31,7 @@ Partial Public Class SFSetupForm
         MoveWaferNumberComboBox.Items.Clear()
 
         ' Next we populate some settings from the elevator configuration. Lets select the cassette.
-        If Not helper.configs.CurrentCassette = Enums.CassetteSwitch.none Then
+        If helper.configs.CurrentCassette > Enums.CassetteSwitch.none Then
 
             'lets just make sure that what the user is looking at matches with their current selection.
             WaferSizeComboBox.SelectedIndex = helper.configs.altSettingsIndex
@@ -252,6 +252,7 @@ Partial Public Class SFSetupForm
         ThrowErrorOnMissingWaferCheckBox.Checked = helper.configs.ThrowErrorOnMissingWafer
         EnableContinuousOperationCheckBox.Checked = helper.configs.RunContinuousMode
         ButtonClickerCheckbox.Checked = helper.configs.DoRandomButtonClicks
+        EnableTooltipsCheckBox.Checked = helper.configs.ShowToolTips
 
 
         ' Then same thing for wafer slot tracking colors.
