@@ -43,7 +43,7 @@ Partial Class SetPasswordDialog
         Me.TableLayoutPanel1.RowCount = 1
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.TableLayoutPanel1.Size = New System.Drawing.Size(190, 29)
-        Me.TableLayoutPanel1.TabIndex = 0
+        Me.TableLayoutPanel1.TabIndex = 2
         '
         'OK_Button
         '
@@ -79,7 +79,7 @@ Partial Class SetPasswordDialog
         Me.PasswordTextBox.Name = "PasswordTextBox"
         Me.PasswordTextBox.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
         Me.PasswordTextBox.Size = New System.Drawing.Size(190, 20)
-        Me.PasswordTextBox.TabIndex = 2
+        Me.PasswordTextBox.TabIndex = 0
         '
         'SetPasswordDialog
         '
