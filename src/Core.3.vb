@@ -391,6 +391,7 @@ Partial Public Class Core
             End Try
         Loop
         RobotThreadRunning = False
+        If AllClosed() Then RaiseEvent DoneShuttingDown()
     End Sub
 
     Sub runMacro()
@@ -414,6 +415,7 @@ Partial Public Class Core
             End Try
         Loop
         MacroThreadRunning = False
+        If AllClosed() Then RaiseEvent DoneShuttingDown()
     End Sub
 
     Sub runStage()
@@ -442,6 +444,7 @@ Partial Public Class Core
             End Try
         Loop
         StageThreadRunning = False
+        If AllClosed() Then RaiseEvent DoneShuttingDown()
     End Sub
 
     ''' <summary>

@@ -296,8 +296,11 @@ Partial Public Class SFHandler
 #Region " core event handlers"
 
     Public Sub doDoneShuttingDown() Handles theCore.DoneShuttingDown
+        ' Raised on the last worker loop's thread, so the close is queued on the window's own.
         ' The form is closed only if it has not already been disposed.
-        If Not Me.IsDisposed Then
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New MethodInvoker(AddressOf doDoneShuttingDown))
+        ElseIf Not Me.IsDisposed Then
             Me.Close()
         End If
     End Sub

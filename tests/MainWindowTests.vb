@@ -16,9 +16,9 @@ Public Class MainWindowTests
     ''' <summary>
     ''' Runs test on a new main window: on the handler stand-in started with standIn and let start
     ''' without homing (Wait), or with no handler (standIn Nothing), where it waits at the
-    ''' communications prompt. prepare may change the settings first.
+    ''' communications prompt. prepare may change the settings first; home answers Home instead.
     ''' </summary>
-    Private Sub InWindow(ByVal standIn As String, ByVal test As Action, Optional ByVal prepare As Action(Of Configuration) = Nothing)
+    Private Sub InWindow(ByVal standIn As String, ByVal test As Action, Optional ByVal prepare As Action(Of Configuration) = Nothing, Optional ByVal home As Boolean = False)
         Dim link As HandlerLink = If(standIn Is Nothing, Nothing, New HandlerLink(standIn))
         If link Is Nothing Then UseSettings(NoHandler)
         Dim c As New Configuration
@@ -32,7 +32,7 @@ Public Class MainWindowTests
                 Assert.True(PumpUntil(Function() form.RetryButton.Visible))
             Else
                 Assert.True(PumpUntil(Function() form.NoButton.Visible And form.NoButton.Text = "Wait"))
-                form.NoButton.PerformClick()
+                CType(If(home, form.YesButton, form.NoButton), Button).PerformClick()
                 Assert.True(PumpUntil(Function() Not core.AllClosed And form.ExitButton.Enabled))
             End If
             test()
@@ -290,6 +290,20 @@ Public Class MainWindowTests
             Assert.True(PumpUntil(Function() File.Exists(log) AndAlso File.ReadAllText(log).Contains("Form finished closing.")))
         End Sub, Sub(c) c.logfile = log)
         Array.ForEach(Directory.GetFiles(".", "*" & log), AddressOf File.Delete)
+    End Sub
+
+    <Fact>
+    Public Sub ExitDuringACycleClosesTheWindowOnceTheLoopsHaveEnded()
+        Configuration.RecipesFile = Path.GetTempFileName()
+        InWindow("--slots 2", Sub()
+            Assert.True(PumpUntil(Function() form.MessageLabel.Text = "Please select slots to run.", 90000))
+            form.RecipeListBox.SelectedItem = "Topside Stage"
+            Assert.True(PumpUntil(Function() form.StartCassetteButton.Enabled))
+            form.StartCassetteButton.PerformClick()
+            Assert.True(PumpUntil(Function() core.WaferOnStage IsNot Nothing, 60000))
+            form.ExitButton.PerformClick()
+            Assert.True(PumpUntil(Function() form.IsDisposed, 30000), "The window stayed open.")
+        End Sub, home:=True)
     End Sub
 
     <Fact>
