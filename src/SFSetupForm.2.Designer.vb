@@ -675,8 +675,8 @@ Partial Class SFSetupForm
         Me.RetractPosTNumbers.DecimalPlaces = 3
         Me.RetractPosTNumbers.Increment = New Decimal(New Integer() {5, 0, 0, 65536})
         Me.RetractPosTNumbers.Location = New System.Drawing.Point(289, 130)
-        Me.RetractPosTNumbers.Maximum = New Decimal(New Integer() {0, 0, 0, 0})
-        Me.RetractPosTNumbers.Minimum = New Decimal(New Integer() {25, 0, 0, -2147483648})
+        Me.RetractPosTNumbers.Maximum = New Decimal(New Integer() {25, 0, 0, 0})
+        Me.RetractPosTNumbers.Minimum = New Decimal(New Integer() {0, 0, 0, 0})
         Me.RetractPosTNumbers.Name = "RetractPosTNumbers"
         Me.RetractPosTNumbers.Size = New System.Drawing.Size(85, 20)
         Me.RetractPosTNumbers.TabIndex = 49

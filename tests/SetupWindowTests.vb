@@ -143,6 +143,23 @@ Public Class SetupWindowTests
     End Sub
 
     <Fact>
+    Public Sub RetractShowsTheShippedTHomeAndANudgeInwardsIsKeptAndReached()
+        Using link As New HandlerLink()
+            Try
+                Connect(link, True)
+                Assert.Equal(1D, form.RetractPosTNumbers.Value)
+                Assert.Equal(Color.White, form.RetractPosTNumbers.BackColor)
+                form.RetractPosTNumbers.DownButton()
+                Assert.Equal("-640", core.configs.DriveMovePositions(Drive.T, Position.HOME))
+                Await(Sub() Press(form.RetractTButton))
+                Assert.Equal(-640L, Counts(Drive.T))
+            Finally
+                Finish()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ADrivesEditedMotorSettingsAreSentWhenItIsInitialised()
         Using link As New HandlerLink()
             Try
