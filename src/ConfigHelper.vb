@@ -318,10 +318,15 @@ Public Class ConfigHelper
         Dim didSomeThing As Boolean = False
         While Not done
             done = True
-            If CommandQueue.Count > 0 Then
+            ' The check and the Dequeue hold the queue's lock together, so a Stop that clears the
+            ' queue in between cannot leave the Dequeue with an empty queue.
+            Dim Cp As commandParams = Nothing
+            SyncLock CommandQueue.SyncRoot
+                If CommandQueue.Count > 0 Then Cp = CommandQueue.Dequeue
+            End SyncLock
+            If Cp IsNot Nothing Then
                 done = False
                 didSomeThing = True
-                Dim Cp As commandParams = CommandQueue.Dequeue
                 Try
 
                     Select Case Cp.command

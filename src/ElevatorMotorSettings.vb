@@ -35,11 +35,13 @@ Friend Class ElevatorMotorSettings
     End Property
 
     Public Sub savechangestemp()
-        For Index = 0 To [Enum].GetValues(GetType(Enums.LynxVariable)).Length - 1
+        ' Rows exist only for stored variables, so each row's variable is found by its name.
+        For Index = 0 To VariablesDataGrid.Rows.Count - 1
+            Dim var As Enums.LynxVariable = [Enum].Parse(GetType(Enums.LynxVariable), VariablesDataGrid.Rows(Index).Cells(0).Value)
             If VariablesDataGrid.Rows(Index).Cells(1).Value = "" Then
-                configs.DriveVariables(selectedDrive, Index) = Nothing
+                configs.DriveVariables(selectedDrive, var) = Nothing
             Else
-                configs.DriveVariables(selectedDrive, Index) = VariablesDataGrid.Rows(Index).Cells(1).Value
+                configs.DriveVariables(selectedDrive, var) = VariablesDataGrid.Rows(Index).Cells(1).Value
             End If
         Next
     End Sub

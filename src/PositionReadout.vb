@@ -29,8 +29,10 @@ Public Class PositionReadout
         ' change and stops after its current sleep when unchecked.
         Me.doCheck = Me.UpdateCheckBox.Checked
         Dim running As Boolean
+        ' Marked running here, under the lock, so a quick second click cannot start a second loop.
         SyncLock checkLock
             running = Me.checkRunning
+            Me.checkRunning = True
         End SyncLock
         If Not running Then
             Dim checkThread As New Threading.Thread(AddressOf getPositionsContinuous)
@@ -42,18 +44,22 @@ Public Class PositionReadout
 
     Private Sub UpdateFrequencyTextBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UpdateFrequencyTextBox.TextChanged
         Try
-            ' Text that does not parse keeps the previous interval.
-            frequency = Integer.Parse(UpdateFrequencyTextBox.Text)
+            ' Text that does not parse, or a negative number, keeps the previous interval.
+            Dim interval As Integer = Integer.Parse(UpdateFrequencyTextBox.Text)
+            If interval >= 0 Then frequency = interval
         Catch ex As Exception
 
         End Try
     End Sub
 
     Private Sub getPositionsContinuous()
-        SyncLock checkLock
-            checkRunning = True
-        End SyncLock
-        Do While Me.doCheck
+        ' The loop decides to end under the lock that the check box takes, so a box checked again
+        ' as it ends either keeps it running or starts a new one.
+        Do
+            SyncLock checkLock
+                checkRunning = Me.doCheck
+                If Not checkRunning Then Exit Do
+            End SyncLock
             ' Invoke runs the read on the UI thread, which owns the text boxes, and blocks until
             ' it finishes, so the sleep below starts only after each read.
             HideButton.Invoke(New Action(AddressOf getPositions))
@@ -61,9 +67,6 @@ Public Class PositionReadout
             ' interval starts at 200 ms.
             Threading.Thread.Sleep(frequency)
         Loop
-        SyncLock checkLock
-            checkRunning = False
-        End SyncLock
     End Sub
 
     Private Sub getPositions()
@@ -113,6 +116,13 @@ Public Class PositionReadout
             logs.log("Exception while reading encoder position: " + ex.Message, "PositionReadout", LogPriority.WARNING)
         End Try
 
+    End Sub
+
+    ''' <summary>
+    ''' A closed readout stops updating, so its loop does not invoke on the disposed form.
+    ''' </summary>
+    Private Sub PositionReadout_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
+        Me.doCheck = False
     End Sub
 
     Private Sub PositionReadout_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -298,7 +298,7 @@ Partial Public Class SFSetupForm
                 MoveUpButton.Enabled = enableMotion
                 MacroZDownButton.Enabled = False
                 MacroZUpButton.Enabled = False
-                MoveMacroTButton.Enabled = True
+                MoveMacroTButton.Enabled = enableMotion
 
                 FlipMacroDown180Button.Enabled = False
                 FlipMacroDownButton.Enabled = False

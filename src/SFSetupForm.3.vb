@@ -502,6 +502,7 @@ Partial Public Class SFSetupForm
     End Sub
 
     Private Sub updateVacuumStateLabels(ByVal valve As Enums.Vac, ByVal state As Boolean) Handles helper.UpdateVacuumStateLabel
+        If Me.IsDisposed Then Exit Sub
         ' The update is always queued with BeginInvoke, even from the UI thread, so the label
         ' changes after this handler returns.
         StopButton.BeginInvoke(New Action(Of Enums.Vac, Boolean)(AddressOf updateVacuumStateLabels2), New Object() {valve, state})

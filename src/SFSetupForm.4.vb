@@ -495,6 +495,7 @@ Partial Public Class SFSetupForm
             RetractPosTNumbers.Increment = x
 
             UpPosZNumbers.Increment = x
+            DownPosZNumbers.Increment = x
 
 
             InterpolateStartRNumbers.Increment = x

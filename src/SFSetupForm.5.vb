@@ -322,6 +322,7 @@ Partial Public Class SFSetupForm
         ' whenever the dialog leaves it untouched.
         inputBox.ShowDialog()
         helper.configs.UserPassword = CStr(inputBox.password)
+        inputBox.Dispose()
     End Sub
 
     Private Sub ChangeAdminPasswordButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ChangeAdminPasswordButton.Click
@@ -330,6 +331,7 @@ Partial Public Class SFSetupForm
         ' Same pattern as the user password, applied to the admin password.
         inputBox.ShowDialog()
         helper.configs.AdminPassword = CStr(inputBox.password)
+        inputBox.Dispose()
     End Sub
 
     Private Sub PauseOnVacantSlotCheckBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PauseOnVacantSlotCheckBox.CheckedChanged
@@ -432,10 +434,9 @@ Partial Public Class SFSetupForm
 
 
     Private Sub InterlockPolarityCheckedListBox_ItemCheck(sender As Object, e As ItemCheckEventArgs) Handles InterlockPolarityCheckedListBox.ItemCheck
-        ' ItemCheck is raised before the check state changes, so e.CurrentValue is the state
-        ' before the click. CBool maps Unchecked to False, and maps both Checked and Indeterminate
-        ' to True.
-        helper.InterlockValueCheckBox_CheckedChanged(CBool(e.CurrentValue), e.Index, False)
+        ' ItemCheck is raised before the check state changes, so the state the click sets is
+        ' e.NewValue. CBool maps Unchecked to False, and maps both Checked and Indeterminate to True.
+        helper.InterlockValueCheckBox_CheckedChanged(CBool(e.NewValue), e.Index, False)
     End Sub
 
     Private Sub InterlockPolarityCheckedListBox_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles InterlockPolarityCheckedListBox.SelectedIndexChanged

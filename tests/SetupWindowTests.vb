@@ -153,6 +153,32 @@ Public Class SetupWindowTests
                 Assert.Equal("-640", core.configs.DriveMovePositions(Drive.T, Position.HOME))
                 Await(Sub() Press(form.RetractTButton))
                 Assert.Equal(-640L, Counts(Drive.T))
+                ' With T out at the macro, a queued command turns the macro T button off too.
+                Dispatch(ThreadedCommand.MoveMotorToPosition, 0, Drive.R, Position.MACRO)
+                Dispatch(ThreadedCommand.MoveMotorToPosition, 0, Drive.T, Position.MACRO)
+                Assert.True(PumpUntil(Function() form.MoveMacroRButton.Enabled))
+                helper.EnableControls(0)
+                Assert.True(PumpUntil(Function() Not form.MoveMacroRButton.Enabled))
+                Assert.False(form.MoveMacroTButton.Enabled)
+            Finally
+                Finish()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheReadoutShowsEachDrivesCountsAndKeepsUpdatingWhateverIntervalIsTyped()
+        Using link As New HandlerLink()
+            Try
+                Connect(link)
+                helper.ShowPositionReadout()
+                Dim readout As PositionReadout = helper.positions
+                Assert.Equal(Counts(Drive.R).ToString(), readout.RotationPositionTextBox.Text)
+                readout.UpdateCheckBox.Checked = True
+                readout.UpdateFrequencyTextBox.Text = "-5"
+                core.ctl.MoveDrive(Drive.R, Position.STAGE)
+                Assert.True(PumpUntil(Function() readout.RotationPositionTextBox.Text = "1280000"))
+                readout.Close()
             Finally
                 Finish()
             End Try
@@ -170,6 +196,9 @@ Public Class SetupWindowTests
                 Await(Sub() Press(form.InitUpDownButton))
                 Assert.Equal(100000L, core.comm.readLongVariable(Drive.U, "VM"))
                 Assert.True(core.comm.Get_Init_Flag(Drive.U))
+                ' The elevator's grid lists only E's stored variables, and keeps each under its name.
+                form.ElevatorMotorSettings1.savechangestemp()
+                Assert.Equal({"50", Nothing}, {core.configs.DriveVariables(Drive.E, LynxVariable.MSDT), core.configs.DriveVariables(Drive.E, LynxVariable.LDCLT)})
             Finally
                 Finish()
             End Try
@@ -195,26 +224,36 @@ Public Class SetupWindowTests
 
     <Fact>
     Public Sub InterlocksAreAddedEditedAndDeletedInListOrder()
-        Try
-            Connect(Nothing)
-            Dim shown() As String = Nothing
-            AddHandler helper.updatePositionInterlocks, Sub(d) shown = d
-            helper.AddNewInterlock(-1, False)
-            Assert.Equal({"New Interlock", "Stage at load position"}, shown)
-            ' Moved to MACRO, the new one comes after the STAGE one.
-            helper.InterlockPositionComboBox_SelectedIndexChanged(Choice("MACRO"), 0, False)
-            helper.InterlockIOComboBox_SelectedIndexChanged(Choice("E25"), 1, False)
-            helper.InterlockValueCheckBox_CheckedChanged(False, 1, False)
-            helper.InterlockDescriptionTextBox_TextChanged("Macro button up", 1, False)
-            Assert.Equal({"Stage at load position", "Macro button up"}, shown)
-            Assert.Equal("0", core.configs.PositionInterlockIOs(Position.MACRO, IOLocation.E25))
-            Assert.Null(core.configs.PositionInterlockIOs(Position.HOME, IOLocation.UNKNOWN))
-            helper.DeleteSelectedInterlock(1, False)
-            Assert.Equal({"Stage at load position"}, shown)
-            Assert.Null(core.configs.PositionInterlockIOs(Position.MACRO, IOLocation.E25))
-        Finally
-            Finish()
-        End Try
+        Using link As New HandlerLink()
+            Try
+                Connect(link, True)
+                Dim shown() As String = Nothing
+                AddHandler helper.updatePositionInterlocks, Sub(d) shown = d
+                helper.AddNewInterlock(-1, False)
+                Assert.Equal({"New Interlock", "Stage at load position"}, shown)
+                ' Moved to MACRO, the new one comes after the STAGE one.
+                helper.InterlockPositionComboBox_SelectedIndexChanged(Choice("MACRO"), 0, False)
+                helper.InterlockIOComboBox_SelectedIndexChanged(Choice("E25"), 1, False)
+                helper.InterlockValueCheckBox_CheckedChanged(False, 1, False)
+                helper.InterlockDescriptionTextBox_TextChanged("Macro button up", 1, False)
+                Assert.Equal({"Stage at load position", "Macro button up"}, shown)
+                Assert.Equal("0", core.configs.PositionInterlockIOs(Position.MACRO, IOLocation.E25))
+                Assert.Null(core.configs.PositionInterlockIOs(Position.HOME, IOLocation.UNKNOWN))
+                helper.DeleteSelectedInterlock(1, False)
+                Assert.Equal({"Stage at load position"}, shown)
+                Assert.Null(core.configs.PositionInterlockIOs(Position.MACRO, IOLocation.E25))
+                ' Without the IO settings the window lists the interlocks to tick, and a tick sets the value.
+                core.configs.showIOConfig = False
+                helper.UpdateSettings()
+                Dim stageIO As IOLocation = [Enum].GetValues(GetType(IOLocation)).Cast(Of IOLocation).Single(Function(io) core.configs.PositionInterlockIOs(Position.STAGE, io) IsNot Nothing)
+                form.InterlockPolarityCheckedListBox.SetItemChecked(0, True)
+                Assert.Equal("1", core.configs.PositionInterlockIOs(Position.STAGE, stageIO))
+                form.InterlockPolarityCheckedListBox.SetItemChecked(0, False)
+                Assert.Equal("0", core.configs.PositionInterlockIOs(Position.STAGE, stageIO))
+            Finally
+                Finish()
+            End Try
+        End Using
     End Sub
 
     Private Shared Function Choice(ByVal item As String) As ComboBox
