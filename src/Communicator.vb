@@ -45,8 +45,9 @@ Public Class Communicator
             Me.serial.Open()
             Me.serial.NewLine = vbLf
             Me.serial.RtsEnable = True
-            ' Turned off so the probe below cannot throw before CTS has been seen. SendCommand
-            ' turns it back on once CTS is present.
+            ' Both turned off so the probe below cannot throw before CTS has been seen. SendCommand
+            ' turns them back on once CTS is present.
+            configs.Powered = False
             configs.AutoCheckPowered = False
 
             ' Probes the elevator, then waits 100 ms and picks up any trailing output before
@@ -515,8 +516,10 @@ Public Class Communicator
         End SyncLock
         logs.log(tReturn, "Comm", LogPriority.DEBUG)
         ' The returned scan data is everything after the last "0,0,0" and the two characters that
-        ' follow it. This line logs the part that is dropped.
-        logs.log("Trimmed off " & tReturn.Substring(0, tReturn.LastIndexOf("0,0,0") + 7), "Comm", LogPriority.DEBUG)
+        ' follow it, or all of it when there is no "0,0,0". This line logs the part that is dropped.
+        Dim cut As Integer = tReturn.LastIndexOf("0,0,0")
+        cut = If(cut < 0, 0, Math.Min(cut + 7, tReturn.Length))
+        logs.log("Trimmed off " & tReturn.Substring(0, cut), "Comm", LogPriority.DEBUG)
         ' Restores the normal speed from the elevator's MOTORPITCH value. setDriveVariables never
         ' writes that value as a variable.
         Me.SendCommand(d, "VM=" & configs.DriveVariables(ENUMS.Drive.E, ENUMS.DriveVariable.MOTORPITCH), 100)
@@ -525,7 +528,7 @@ Public Class Communicator
         ' Runs after the sensor and enable output are restored, so an encoder error throws with
         ' the IOs already back in their idle state.
         CheckEncoder(d)
-        Return tReturn.Substring(tReturn.LastIndexOf("0,0,0") + 7)
+        Return tReturn.Substring(cut)
     End Function
 #End Region
 

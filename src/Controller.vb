@@ -141,7 +141,7 @@ Public Class Controller
         logs.log("Begin Homing drive: " + d.ToString, "Controller", Enums.LogPriority.DEBUG)
 
         ' Encoder checks stay off until POS is zeroed and are turned on just before the first real
-        ' move. A timeout at the escape step throws with them still off.
+        ' move. A timeout at any step throws with them still off.
         configs.DoEncoderChecks = False
 
         comm.setupIO(configs.DrivePlusLimit(d), Enums.IOType.plus_limit, configs.DriveLimitActiveHigh(d), False)
@@ -165,7 +165,11 @@ Public Class Controller
 
         comm.SendCommand(d, "SLEW " & configs.DriveHomeFastSpeed(d).ToString, 100)
 
-        finishMove(d, -1, configs.DriveHomeTimeout(d))
+        ' A search or slow approach that does not reach the switch in time stops the slew and throws.
+        If Not finishMove(d, -1, configs.DriveHomeTimeout(d)) Then
+            comm.SendCommand(d, "SLEW 0", 100)
+            Throw New TimeoutException("Failed to reach the home switch.")
+        End If
 
         comm.SendCommand(d, "MOVR -" & configs.DriveHomeBackoutDistance(d).ToString, 100)
 
@@ -173,7 +177,10 @@ Public Class Controller
 
         comm.SendCommand(d, "SLEW " & configs.DriveHomeSlowSpeed(d).ToString, 100)
 
-        finishMove(d, -1, configs.DriveHomeTimeout(d))
+        If Not finishMove(d, -1, configs.DriveHomeTimeout(d)) Then
+            comm.SendCommand(d, "SLEW 0", 100)
+            Throw New TimeoutException("Failed to reach the home switch.")
+        End If
 
         comm.SendCommand(d, "POS=0.000", 100)
         comm.SendCommand(d, "CTR2=0", 100)
@@ -255,7 +262,12 @@ Public Class Controller
         ' This slow approach stops only if the minus limit is still armed from the search loop.
         comm.SendCommand(d, "SL -" & configs.DriveHomeSlowSpeed(d).ToString, 100)
 
-        finishMove(d, -1, configs.DriveHomeTimeout(d))
+        ' A timeout here is handled as in the search loop.
+        If Not finishMove(d, -1, configs.DriveHomeTimeout(d)) Then
+            comm.SendCommand(d, "SL 0", 100)
+            comm.setupIO(configs.DriveMinusLimit(d), Enums.IOType.input, configs.DriveLimitActiveHigh(d), False)
+            Throw New Exception("Falied to home drive R - Timed out.")
+        End If
 
         comm.SendCommand(d, "P=0", 100)
 

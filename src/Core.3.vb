@@ -135,7 +135,7 @@ Partial Public Class Core
             SyncLock theWafer
                 theWafer.status = theStatus(7)
                 theWafer.status.reset()
-                fl.doMacroJoystick(True, WaferOnMacro.status)
+                fl.doMacroJoystick(True, theWafer.status)
             End SyncLock
             ' tempActionStat is the same object as theStatus(7), which the wafer's status was just
             ' set to and reset, so this reads the result of this run.
@@ -328,6 +328,9 @@ Partial Public Class Core
                     Thread.Sleep(100)
                 Loop
                 If MustRehome And Not shutdown Then
+                    ' The request is taken now, so a failed home waits in handleHandlerMustRehome for
+                    ' the next one instead of retrying at once.
+                    manualRehomePending = False
                     RaiseEvent NowHoming(True, False) 'must disable disabled buttons again if we are rehoming
                     Try
                         If Not HomeLoader() Then

@@ -370,6 +370,11 @@ Partial Public Class Core
                     Thread.Sleep(1000)
                 Next
             Loop
+            ' A wait ended by Quit or a rehome, with no cassette, cancels the fetch.
+            If Not CassetteLoaded(False) Then
+                theWafer.status.Cancelled = True
+                Exit Sub
+            End If
             If automap Then
                 Do While Not CassetteIsMapped And Not Quit And Not MustRehome
                     If mapCassette(False) Then

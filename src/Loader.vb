@@ -303,7 +303,7 @@ Public Class Loader
                     If Not comm.ReadVacuum(Enums.Vac.End_effector) Then
                         comm.SetVacuum(Enums.Vac.End_effector, False)
                         If configs.CurrentCassette = cassette Then
-                            ctl.moveDrivetoOffset(Enums.Drive.E, configs.getWaferGetHeight(slot, cassette, configs.CurrentAltSettings(cassette), False), False)
+                            ctl.moveDrivetoOffset(Enums.Drive.E, configs.getWaferGetHeight(slot, cassette, configs.CurrentAltSettings(cassette), useInvertedPosition), False)
                         End If
                         status.HadError = True
                         status.ErrorString = "Vacuum not detected"
@@ -972,10 +972,10 @@ Public Class Loader
                             results += "Cross-slotted wafer detected around slot " + correctSlot.ToString + vbNewLine
                             logs.log("Cross-slotted wafer detected around slot " + correctSlot.ToString, "Loader", Enums.LogPriority.WARNING)
                             ' WaferID gathers the slots into one line such as "Cross slotted:
-                            ' 4,7". A slot already in the text is not added again.
+                            ' 4,7". A slot already in the list is not added again.
                             If WaferID = "" Then
                                 WaferID = "Cross slotted: " + correctSlot.ToString
-                            ElseIf Not WaferID.Contains(correctSlot.ToString) Then
+                            ElseIf Not WaferID.Split(" "c, ","c).Contains(correctSlot.ToString) Then
                                 WaferID += "," + correctSlot.ToString
                             End If
 
@@ -1039,8 +1039,8 @@ Public Class Loader
 
             slot = 1
             ' The segment still open when the readings end is added here, so the last group is
-            ' kept.
-            waferRegions.Add(waferSegment)
+            ' kept. With no readings there is no segment to add.
+            If waferSegment.Count > 0 Then waferRegions.Add(waferSegment)
 
             Dim topSpot As Integer
             Dim low, high As Double

@@ -98,22 +98,23 @@ Public Class Logger
                     Else
                         filename = ""
                     End If
-                    Dim str As New IO.StreamWriter(New IO.FileStream(filename & configs.logfile, IO.FileMode.Append))
-                    For Each m As LogMessage In toFlush
-                        str.WriteLine(m.sender & ": " & m.priority.ToString() & " at " & m.timestamp.ToString() & " -- " & m.message)
-                        If Not senders.Contains(m.sender) Then senders.Add(m.sender)
-                    Next
-                    str.Close()
+                    ' Using closes each file even when a write throws, so a retry can open it again.
+                    Using str As New IO.StreamWriter(New IO.FileStream(filename & configs.logfile, IO.FileMode.Append))
+                        For Each m As LogMessage In toFlush
+                            str.WriteLine(m.sender & ": " & m.priority.ToString() & " at " & m.timestamp.ToString() & " -- " & m.message)
+                            If Not senders.Contains(m.sender) Then senders.Add(m.sender)
+                        Next
+                    End Using
                     ' Each sender also gets its own file, named prefix & sender & "_" & logfile,
                     ' holding only that sender's lines in logged order.
                     For Each s As String In senders
-                        Dim sstr As New IO.StreamWriter(New IO.FileStream(filename & s & "_" & configs.logfile, IO.FileMode.Append))
-                        For Each m As LogMessage In toFlush
-                            If m.sender = s Then
-                                sstr.WriteLine(m.sender & ": " & m.priority.ToString() & " at " & m.timestamp.ToString() & " -- " & m.message)
-                            End If
-                        Next
-                        sstr.Close()
+                        Using sstr As New IO.StreamWriter(New IO.FileStream(filename & s & "_" & configs.logfile, IO.FileMode.Append))
+                            For Each m As LogMessage In toFlush
+                                If m.sender = s Then
+                                    sstr.WriteLine(m.sender & ": " & m.priority.ToString() & " at " & m.timestamp.ToString() & " -- " & m.message)
+                                End If
+                            Next
+                        End Using
                     Next
                     toFlush = Nothing
 

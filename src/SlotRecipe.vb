@@ -143,11 +143,11 @@ Public Class SlotRecipe
         ' Old settings are discarded first, so slots without an entry end up as None.
         ReDim perWaferSettings(25)
 
-        ' The first entry goes to slot 1. A non-hex entry throws out of this method, leaving
-        ' earlier slots set and the rest None. More than 25 entries throws
-        ' IndexOutOfRangeException.
+        ' The first entry goes to slot 1; the empty field that getString writes first is skipped. A
+        ' non-hex entry throws out of this method, leaving earlier slots set and the rest None. More
+        ' than 25 entries throws IndexOutOfRangeException.
         Dim wafer As Integer = 1
-        For Each oneWaferString As String In flags.Split(CChar(","))
+        For Each oneWaferString As String In flags.TrimStart(CChar(",")).Split(CChar(","))
             perWaferSettings(wafer) = CType(Convert.ToInt32(oneWaferString.Trim, 16), PerWaferSetting)
             wafer += 1
 

@@ -104,6 +104,12 @@ Public Class CassetteTests
                 MapCassette()
                 Assert.True(core.CassetteIsMapped)
                 Assert.Equal({2, 4, 25}, Enumerable.Range(1, 25).Where(Function(s) core.cassette(s).WaferInSlot()).ToArray())
+                For Each slot As String In {"2", "4", "25"}
+                    link.Send("take " & slot)
+                Next
+                MapCassette()
+                Assert.True(core.CassetteIsMapped)
+                Assert.Empty(Enumerable.Range(1, 25).Where(Function(s) core.cassette(s).WaferInSlot()))
             Finally
                 Finish()
             End Try

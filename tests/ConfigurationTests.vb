@@ -105,6 +105,10 @@ Public Class ConfigurationTests
         Assert.Equal("Backside", loaded.name)
         Assert.True(loaded.getSlotInitalMacro(3) And loaded.getSlotBackMacro(3) And loaded.getSlotBackStage(3))
         Assert.False(loaded.getSlotTopMacro(3) Or loaded.getSlotTopStage(3) Or loaded.getSlotBackMacro(4))
+        ' A recipe set from another's text takes the same slot flags.
+        Dim copy As New SlotRecipe("Copy")
+        copy.setFromString(loaded.getString())
+        Assert.Equal(loaded.getString(), copy.getString())
     End Sub
 
     <Fact>

@@ -22,6 +22,9 @@ Public Class HandlerTests
             Try
                 Assert.True(core.configs.Connected)
                 Assert.Equal({Drive.E, Drive.F, Drive.R, Drive.T, Drive.U}, core.configs.ValidDriveNames)
+                ' Opened again, the port goes on watching for a loss of power.
+                core.comm.open()
+                Assert.True(core.configs.AutoCheckPowered)
             Finally
                 Finish(core)
             End Try
@@ -40,6 +43,13 @@ Public Class HandlerTests
                 core.ctl.MoveDrive(Drive.R, Position.STAGE)
                 Assert.True(core.ctl.finishMove(Drive.R, Position.STAGE))
                 Assert.Equal(Long.Parse(core.configs.DriveMovePositions(Drive.R, Position.STAGE)), core.comm.readLongVariable(Drive.R, "P"))
+
+                ' An elevator that never reaches its home switch is not homed.
+                link.Send("set " & core.configs.DrivePlusLimit(Drive.E).ToString() & " 0")
+                core.configs.DriveHomeTimeout(Drive.E) = 1000
+                core.comm.Set_Init_Flag(Drive.E, False)
+                Assert.Throws(Of TimeoutException)(Sub() core.ctl.homeDrive(Drive.E))
+                Assert.False(core.comm.Get_Init_Flag(Drive.E))
             Finally
                 Finish(core)
             End Try

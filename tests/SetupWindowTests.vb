@@ -136,6 +136,11 @@ Public Class SetupWindowTests
                 Assert.False(Await(Sub() Press(form.PutStageButton)).HadError)
                 Assert.Equal("size 32 slots  ee 0 macro 0 stage 1", link.Send("state"))
                 Assert.True(PumpUntil(Function() form.StatusHadErrorLabel.Text = "Had Error: False"))
+                ' An empty slot fetched at the inverted position leaves E at that slot's inverted get height.
+                form.UseInvertedPositionForGetPutCassetteButtons.Checked = True
+                form.GetPutWaferSlotComboBox.SelectedItem = "3"
+                Assert.Equal("Vacuum not detected", Await(Sub() Press(form.GetCassetteButton)).ErrorString)
+                Assert.Equal(CLng(core.configs.getWaferGetHeight(3, 32, 0, True)), Counts(Drive.E))
             Finally
                 Finish()
             End Try
