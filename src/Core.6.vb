@@ -194,6 +194,11 @@ Partial Public Class Core
                         Thread.Sleep(1000)
                     Next
                 Loop
+                ' As in GetCassette, a wait that ends with no cassette cancels the placement.
+                If Not CassetteLoaded(False) Then
+                    theWafer.status.Cancelled = True
+                    Exit Sub
+                End If
                 If automap Then
                     ' Keeps calling mapCassette until the cassette is mapped or the cycle is
                     ' stopped.

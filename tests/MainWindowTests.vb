@@ -6,6 +6,7 @@ Imports System.IO
 Public Class MainWindowTests
     Private Shared ReadOnly NoHandler As String = Path.Combine(Path.GetTempPath(), "no-handler-here")
     Private form As SFHandler
+    Private link As HandlerLink
 
     Private ReadOnly Property core As Core
         Get
@@ -19,7 +20,7 @@ Public Class MainWindowTests
     ''' communications prompt. prepare may change the settings first; home answers Home instead.
     ''' </summary>
     Private Sub InWindow(ByVal standIn As String, ByVal test As Action, Optional ByVal prepare As Action(Of Configuration) = Nothing, Optional ByVal home As Boolean = False)
-        Dim link As HandlerLink = If(standIn Is Nothing, Nothing, New HandlerLink(standIn))
+        link = If(standIn Is Nothing, Nothing, New HandlerLink(standIn))
         If link Is Nothing Then UseSettings(NoHandler)
         Dim c As New Configuration
         c.load()
@@ -254,6 +255,29 @@ Public Class MainWindowTests
             form.YesButton.PerformClick()
             Assert.True(PumpUntil(Function() c.lastAutoRehome > Now.AddMinutes(-1), 90000))
         End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ARehomeThatFailsWaitsForTheNextRequest()
+        InWindow("", Sub()
+            Dim c As Configuration = core.configs
+            Dim attempts As Integer = 0
+            AddHandler core.StatusUpdate, Sub(sender, message, detail) If message = "Homing handler please wait....." Then attempts += 1
+            link.Send("set " & c.DrivePlusLimit(Drive.E).ToString() & " 0")
+            c.DriveHomeTimeout(Drive.E) = 1000
+            Using Answer(Of CheckPasswordDialog)(Sub(d) d.OK_Button.PerformClick())
+                form.LogOutButton.PerformClick()
+            End Using
+            Using Answer(Of Form)(Sub(f) f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick())
+                Assert.True(PumpUntil(Function() form.HomeHandlerButton.Enabled))
+                form.HomeHandlerButton.PerformClick()
+                Assert.True(PumpUntil(Function() form.YesButton.Visible And form.YesButton.Text = "Home"))
+                form.YesButton.PerformClick()
+                Assert.True(PumpUntil(Function() form.MessageLabel.Text = "ERROR DETECTED", 90000))
+            End Using
+            PumpUntil(Function() False, 3000)
+            Assert.Equal(1, attempts)
+        End Sub, home:=True)
     End Sub
 
     <Fact>
