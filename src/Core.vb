@@ -1,6 +1,5 @@
 Imports System.Threading
 Imports System.ComponentModel
-Imports TorleLio.StaticFunctions
 
 
 Partial Public Class Core

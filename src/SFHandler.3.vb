@@ -2,7 +2,6 @@ Option Explicit On
 
 Imports System.IO
 Imports TorleLio.Enums
-Imports TorleLio.CassetteData
 
 Partial Public Class SFHandler
     Inherits System.Windows.Forms.Form
