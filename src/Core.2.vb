@@ -269,12 +269,12 @@ Partial Public Class Core
                 initialized = True
             Catch ex As Exception
                 If Not configs.Connected Then
-                    Dim dialogResponse As String = Me.getUserResponse("COMMUNICATIONS FAILURE", _
+                    Me.getUserResponse("COMMUNICATIONS FAILURE", _
                         "Can't talk to loader, check communication settings & cables." & vbNewLine & _
                         "Also ensure that the handler is powered up." & vbNewLine & _
                         "Exception message: " & ex.Message, New String() {"Retry"})
                 Else
-                    Dim dialogResponse As String = Me.getUserResponse("SERIOUS ERROR", _
+                    Me.getUserResponse("SERIOUS ERROR", _
                         "EXCEPTION: " & ex.Message, New String() {"Retry"})
                 End If
                 ' The setup panel is enabled after a failure so communication settings can be
@@ -287,7 +287,7 @@ Partial Public Class Core
                     RaiseEvent SubStatusUpdate("Connected", 5)
                 Else
                     RaiseEvent EnableSetupPanel(True)
-                    Dim dialogResponse As String = Me.getUserResponse("COMMUNICATIONS FAILURE", _
+                    Me.getUserResponse("COMMUNICATIONS FAILURE", _
                         "Can't talk to loader, check communication settings & cables." & vbNewLine & _
                         "Also ensure that the handler is powered up.", New String() {"Retry"})
                     initialized = False

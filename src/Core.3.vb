@@ -4,14 +4,6 @@ Partial Public Class Core
 
     'This section contains all the logical code for the handler. (IE loading wafers, inspecting stuff, etc.)
 
-    'Config & log files
-
-    'These three variables hold the wafer that is currently on that object. (Nothing when vacant)
-
-    'keep a record of the current state of the cassette
-
-    'Events
-
     ''' <summary>
     ''' handleHandlerMustRehome blocks until a rehome or shutdown, so the catch returns only after
     ''' that.
@@ -103,16 +95,12 @@ Partial Public Class Core
         If WaferOnMacro Is Nothing Then Exit Sub
         If theWafer Is Nothing Then Exit Sub
 
-        'check for checkBeforeMacro
-        If configs.waitBeforeMacro = False Then
-        End If
         RaiseEvent StatusUpdate("Macro", "Initial Macro Enabled", "Press the button on the macro joystick to finish initial macro inspection.")
         Try
-            Dim initialStatus As ActionStatus = theStatus(11)
             ' The joystick call runs inside the wafer lock, so anything else locking this wafer
             ' waits for the whole inspection.
             SyncLock theWafer
-                theWafer.status = theStatus(11)
+                theWafer.status = theStatus(Wafer.waferOperation.InitialMacro)
                 theWafer.status.reset()
                 fl.doInitialMacro(WaferOnMacro.status)
             End SyncLock
@@ -131,28 +119,28 @@ Partial Public Class Core
 
         RaiseEvent StatusUpdate("Macro", "Topside Joystick Enabled", "Press the button on the macro joystick to finish topside inspection.")
         Try
-            Dim tempActionStat As ActionStatus = theStatus(7)
+            Dim tempActionStat As ActionStatus = theStatus(Wafer.waferOperation.TopsideMacro)
             SyncLock theWafer
-                theWafer.status = theStatus(7)
+                theWafer.status = theStatus(Wafer.waferOperation.TopsideMacro)
                 theWafer.status.reset()
                 fl.doMacroJoystick(True, theWafer.status)
             End SyncLock
-            ' tempActionStat is the same object as theStatus(7), which the wafer's status was just
-            ' set to and reset, so this reads the result of this run.
+            ' tempActionStat is the same object as the TopsideMacro status, which the wafer's status
+            ' was just set to and reset, so this reads the result of this run.
             If Not tempActionStat.HadError Then
                 If tempActionStat.Cancelled Then Exit Sub
                 RaiseEvent StatusUpdate("Macro", "", "Topside Inspection Complete.")
                 theWafer.done(Wafer.waferOperation.TopsideMacro)
             Else 'something went wrong, we got an error, let's pop it up to the user via the loadWafers page and ask them what they want to do
-                Dim next_action As Boolean = True
-                Dim macro_skip As Boolean = False
+                Dim onMacro As Boolean = True
+                Dim checkOk As Boolean = False
                 Dim direction As String = ""
 
                 If Not Quit Then
-                    findwafer(macro_skip, False, False, next_action)
-                    ' When findwafer leaves macro_skip False, the operator is not asked and
+                    findwafer(checkOk, False, False, onMacro)
+                    ' When findwafer leaves checkOk False, the operator is not asked and
                     ' TopsideMacro stays pending.
-                    If macro_skip = False Then Exit Sub
+                    If checkOk = False Then Exit Sub
 
                     ' Retry marks nothing, so the inspection stays pending on the wafer. Abort
                     ' only sets Quit.
@@ -179,22 +167,20 @@ Partial Public Class Core
 
         RaiseEvent StatusUpdate("Macro", "Backside Joystick Enabled", "Press the button on the macro joystick to finish backside inspection.")
         Try
-            Dim tempActionStat As ActionStatus = theStatus(8)
+            Dim tempActionStat As ActionStatus = theStatus(Wafer.waferOperation.BacksideMacro)
             SyncLock theWafer
-                theWafer.status = theStatus(8)
+                theWafer.status = theStatus(Wafer.waferOperation.BacksideMacro)
                 theWafer.status.reset()
                 fl.doMacroJoystick(False, theWafer.status)
             End SyncLock
-            ' tempActionStat is the same object as theStatus(8), so this reads the result of this
-            ' run.
+            ' tempActionStat is the same object as the BacksideMacro status, so this reads the result
+            ' of this run.
             If Not tempActionStat.HadError Then
                 If tempActionStat.Cancelled Then Exit Sub
                 RaiseEvent StatusUpdate("Macro", "", "Backside Inspection Complete.")
                 theWafer.done(Wafer.waferOperation.BacksideMacro)
             Else
                 'something went wrong, we got an error, let's pop it up to the user via the loadWafers page and ask them what they want to do
-                Dim next_action As Boolean = True
-                Dim macro_skip As Boolean = True
                 Dim direction As String = ""
 
                 If Not Quit Then
@@ -372,7 +358,7 @@ Partial Public Class Core
                         SyncLock homeLock
                             If manualRehomePending Then handleUserRequestedRehome()
                         End SyncLock
-                        ctl.MacroPutDownWafer(theStatus(5), False)
+                        ctl.MacroPutDownWafer(theStatus(Wafer.waferOperation.GetMacro), False)
                         ' Keeping last known and expected equal to the switch while idle means
                         ' CassetteLoaded accepts the current size.
                         lastKnownCassetteSize = configs.CurrentCassette
@@ -454,10 +440,10 @@ Partial Public Class Core
     ''' Returns True only when the stage vacuum was released. A request is acted on when there is a
     ''' wafer on the stage or no cassette cycle is running.
     ''' </summary>
-    Function checkForReleaseVac(ByVal nextWaferOperationMustBeNone As Boolean)
+    Function checkForReleaseVac(ByVal holdWhileGetStageIsNext As Boolean) As Boolean
         If ReleaseVacuumPending And (Not WaferOnStage Is Nothing Or CassetteCycleRunning = False) Then
             If Not WaferOnStage Is Nothing Then
-                If WaferOnStage.getNextOperation = Wafer.waferOperation.GetStage And nextWaferOperationMustBeNone Then
+                If WaferOnStage.getNextOperation = Wafer.waferOperation.GetStage And holdWhileGetStageIsNext Then
                     Return False
                 End If
             End If
@@ -470,7 +456,7 @@ Partial Public Class Core
                     ' This is checked again after the prompt because the wafer's next operation
                     ' may have changed while waiting for the answer. If it is now GetStage, the
                     ' vacuum stays on and the request is already gone.
-                    If WaferOnStage.getNextOperation <> Wafer.waferOperation.GetStage Or nextWaferOperationMustBeNone = False Then
+                    If WaferOnStage.getNextOperation <> Wafer.waferOperation.GetStage Or holdWhileGetStageIsNext = False Then
                     Else
                         Return False
                     End If

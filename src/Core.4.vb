@@ -8,7 +8,7 @@ Partial Public Class Core
     ''' </summary>
     Private Sub loadWafers()
         Quit = False
-        Dim foundStage, foundRobot, foundMacro As Boolean
+        Dim onRobot, onMacro, onStage As Boolean
         Dim nextWafer As Wafer = getNextWafer()
         Dim returnWafers As Boolean
         Dim response As String
@@ -27,11 +27,11 @@ Partial Public Class Core
         Else
             ' Each flag starts True. The loop below ends only once findwafer leaves all three
             ' False, or on Quit or a rehome.
-            foundStage = True
-            foundMacro = True
-            foundRobot = True
-            findwafer(True, foundStage, foundMacro, foundRobot)
-            Do While (foundStage Or foundMacro Or foundRobot) And Not Quit And Not MustRehome
+            onRobot = True
+            onStage = True
+            onMacro = True
+            findwafer(True, onRobot, onStage, onMacro)
+            Do While (onRobot Or onStage Or onMacro) And Not Quit And Not MustRehome
                 ' Any value that is neither "Retry" nor Nothing makes the prompt show at least
                 ' once.
                 response = "23"
@@ -47,7 +47,7 @@ Partial Public Class Core
                         Thread.Sleep(300)
                     End If
                 Loop
-                findwafer(True, foundStage, foundMacro, foundRobot)
+                findwafer(True, onRobot, onStage, onMacro)
             Loop
 
             ' Polls every 500 ms. Only Quit or a rehome ends the wait without a cassette.
@@ -172,13 +172,13 @@ Partial Public Class Core
                         WaferOnMacro = Nothing
                         WaferOnStage = Nothing
                         CassetteIsMapped = True
-                        foundStage = True
-                        foundMacro = True
-                        foundRobot = True
-                        findwafer(True, foundStage, foundMacro, foundRobot)
+                        onRobot = True
+                        onStage = True
+                        onMacro = True
+                        findwafer(True, onRobot, onStage, onMacro)
                         ' Quit is already True on this path, so only a rehome ends the prompt
                         ' early.
-                        Do While (foundStage Or foundMacro Or foundRobot) And Not MustRehome
+                        Do While (onRobot Or onStage Or onMacro) And Not MustRehome
                             clearResponse = "23"
                             Do While clearResponse <> "Retry" And clearResponse IsNot Nothing And Not MustRehome
                                 clearResponse = getUserResponse("WAFERS DETECTED", "Wafers were detected on the system." & vbCrLf & "Remove wafers and click Retry to continue." & vbCrLf & "Use the other buttons to disable vacuum so that wafers can be removed manually.", New String() {"Retry", "Stage", "End Effector"})
@@ -190,7 +190,7 @@ Partial Public Class Core
                                     Thread.Sleep(300)
                                 End If
                             Loop
-                            findwafer(True, foundStage, foundMacro, foundRobot)
+                            findwafer(True, onRobot, onStage, onMacro)
                         Loop
                     End If
 
@@ -250,7 +250,7 @@ Partial Public Class Core
                                     remapFailed = True
                                 End If
                                 If remapFailed Then
-                                    Dim mapResponse As String = getUserResponse("ERROR MAPPING CASSETTE", "Detected an error while attempting to automatically remap the cassette during a cassette cycle. " & vbCrLf & remapMessage & vbCrLf & "Click ""OK"" to continue.", New String() {"OK"})
+                                    getUserResponse("ERROR MAPPING CASSETTE", "Detected an error while attempting to automatically remap the cassette during a cassette cycle. " & vbCrLf & remapMessage & vbCrLf & "Click ""OK"" to continue.", New String() {"OK"})
                                 End If
                             Loop
                             ' Leaving the loop still failed happens only through Quit or a rehome.
@@ -297,10 +297,10 @@ Partial Public Class Core
                             WaferOnRobot.status.Cancelled = True
                         Loop
                     End If
-                    foundStage = True
-                    foundMacro = True
-                    foundRobot = True
-                    findwafer(True, foundStage, foundMacro, foundRobot)
+                    onRobot = True
+                    onStage = True
+                    onMacro = True
+                    findwafer(True, onRobot, onStage, onMacro)
                     ' A Nothing answer ends the loop, but it leaves returnWafers True because it
                     ' is not "Cancel".
                     If Not CassetteLoaded(False) And (WaferOnStage IsNot Nothing Or WaferOnMacro IsNot Nothing Or WaferOnRobot IsNot Nothing) Then

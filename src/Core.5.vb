@@ -2,45 +2,18 @@ Imports System.IO.Ports
 
 
 Partial Public Class Core
-    'Configuration storage class
-
-    'Logging
-
-    'Communication to SCV
-
-    'Communications controller
-
-    'Container to store and manipulate Wafer status objects
-    'Current Wafer on stage
-    'Current Wafer on macro
-    'Current Wafer on robot
-
-    'Master status object, used to track system-wide status
-    'List of action status objects
-
-    'Whether the cassette has been indexed (requires a scan if not)
-    'Whether do the mapping setup routine
-    'Whether an unrecoverable system error has occured
-
-    'Whether application has requested quit
-    'Whether the macro needs to be recalibrated
-    'Whether a cassette is being cycled
-
-#Region "CORE EVENT DECLARATIONS"
-
-#End Region
 
 #Region "Macro Inspection Routine"
 
     Private Sub doMacroInspection()
-        If WaferOnMacro Is Nothing = False And Quit = False And MustRehome = False Then
+        If WaferOnMacro IsNot Nothing And Quit = False And MustRehome = False Then
             If WaferOnMacro.getNextOperation <> Wafer.waferOperation.None And WaferOnMacro.getNextOperation <> Wafer.waferOperation.GetMacro Then
                 RaiseEvent StatusUpdate("Macro", "Running Macro Inspection.", "")
                 RaiseEvent EnableManualMacro(True)
                 ' WaferOnMacro can be set to Nothing elsewhere in this class, for example by
                 ' handleGetMacroError, so it is checked again after each step.
                 While WaferOnMacro.getNextOperation <> Wafer.waferOperation.None And WaferOnMacro.getNextOperation <> Wafer.waferOperation.GetMacro And Quit = False And MustRehome = False
-                    If WaferOnMacro Is Nothing = True Or Quit = True Or MustRehome = True Then Exit While
+                    If WaferOnMacro Is Nothing Or Quit = True Or MustRehome = True Then Exit While
                     Select Case WaferOnMacro.getNextOperation
                         Case Wafer.waferOperation.InitialMacro
                             handleInitialMacro(WaferOnMacro)
@@ -56,35 +29,35 @@ Partial Public Class Core
                     While DoingSetup = True Or MasterStatus.Paused = True
                         Threading.Thread.Sleep(100)
                     End While
-                    If WaferOnMacro Is Nothing = True Then Exit While
+                    If WaferOnMacro Is Nothing Then Exit While
                 End While
 
 
                 RaiseEvent StatusUpdate("Macro", "Macro inspection finished.", "")
                 RaiseEvent EnableManualMacro(False)
-                If WaferOnMacro Is Nothing = False Then
+                If WaferOnMacro IsNot Nothing Then
                     WaferOnMacro.macroInspectionFinished()
                     SyncLock WaferOnMacro
                         ' Passing True to the put-down is used only when the backside stage is
                         ' enabled and not yet done and the cycle is not stopping.
                         If Quit = False And MustRehome = False And WaferOnMacro.BottomStageEnabled = True And WaferOnMacro.getOperationFinished(Wafer.waferOperation.BacksideStage) = False Then
-                            ctl.MacroPutDownWafer(theStatus(5), True)
+                            ctl.MacroPutDownWafer(theStatus(Wafer.waferOperation.GetMacro), True)
                         Else
-                            ctl.MacroPutDownWafer(theStatus(5), False)
+                            ctl.MacroPutDownWafer(theStatus(Wafer.waferOperation.GetMacro), False)
                         End If
                     End SyncLock
                 End If
             Else
                 ' A wafer that reaches the macro with nothing left to run is still marked finished
                 ' once and put down, so it can move on.
-                If WaferOnMacro Is Nothing = False Then
+                If WaferOnMacro IsNot Nothing Then
                     If WaferOnMacro.isMacroFinished = False Then
                         WaferOnMacro.macroInspectionFinished()
                         SyncLock WaferOnMacro
                             If Quit = False And MustRehome = False And WaferOnMacro.BottomStageEnabled = True And WaferOnMacro.getOperationFinished(Wafer.waferOperation.BacksideStage) = False Then
-                                ctl.MacroPutDownWafer(theStatus(5), True)
+                                ctl.MacroPutDownWafer(theStatus(Wafer.waferOperation.GetMacro), True)
                             Else
-                                ctl.MacroPutDownWafer(theStatus(5), False)
+                                ctl.MacroPutDownWafer(theStatus(Wafer.waferOperation.GetMacro), False)
                             End If
                         End SyncLock
                     End If
@@ -303,7 +276,7 @@ Partial Public Class Core
             End If
             If end_effector = True Then end_effector = comm.CheckVacuum(Enums.Vac.End_effector)
             ' Same macro sensor input as in verifyNoWafer, and 1 means a wafer is present.
-            If macro = True Then macro = (comm.ReadIO(configs.DriveMinusLimit(4)) = 1)
+            If macro = True Then macro = (comm.ReadIO(configs.DriveMinusLimit(Enums.Drive.T)) = 1)
         Catch ex As Exception
             Dim state As String
             state = getUserResponse("EXCEPTION WHILE LOOKING FOR WAFERS", ex.Message & vbCrLf & "Restore vacuum and click 'Retry' to attempt to continue." & vbCrLf & "Use the other buttons to disable vacuum solenoids that don't have wafers on them.", New String() {"Retry", "Stage", "End Effector"})
@@ -375,9 +348,9 @@ Partial Public Class Core
             End If
         Next
 
-        ' The macro wafer sensor is the input configured as DriveMinusLimit(4), and 1 means
+        ' The macro wafer sensor is the input configured as DriveMinusLimit(Enums.Drive.T), and 1 means
         ' present.
-        Results(2) = comm.ReadIO(configs.DriveMinusLimit(4)) = 1
+        Results(2) = comm.ReadIO(configs.DriveMinusLimit(Enums.Drive.T)) = 1
         If Results(2) = True Then Results(3) = False
         Return Results
 
@@ -388,20 +361,16 @@ Partial Public Class Core
 
     Public Sub handleGetStageError(ByVal thewafer As Wafer)
         Dim user As String = ""
-        Dim stage, macro As Boolean
-        Dim system As Boolean = True
-        stage = True
-        macro = True
-        ' Arguments bind by position. The local stage receives the system vacuum result, system
-        ' receives the end effector check, and macro receives the stage vacuum check. The literal
-        ' False leaves the macro sensor unread.
-        findwafer(stage, system, macro, False)
-        If stage = False Then
+        Dim checkOk, onStage As Boolean
+        Dim onRobot As Boolean = True
+        checkOk = True
+        onStage = True
+        ' The literal False leaves the macro sensor unread.
+        findwafer(checkOk, onRobot, onStage, False)
+        If checkOk = False Then
             Exit Sub
         End If
-        ' From here on, macro means a wafer is held on the stage and system means a wafer is held
-        ' on the robot end effector.
-        If macro = False And system = False Then
+        If onStage = False And onRobot = False Then
             user = getUserResponse("No Wafer on Stage", "Attempted to get wafer from stage, but no wafer was detected." & vbCrLf & "Retry, Ignore or Abort Cassette Cycle?", New String() {"Retry", "Ignore", "Abort"})
             If user = "Abort" Then
                 RaiseEvent StatusUpdate("LoadWafers", "Operation cancelled", "")
@@ -412,7 +381,7 @@ Partial Public Class Core
                 WaferOnStage = Nothing
                 setSlotIndicatorColor(thewafer.slot, configs.ErrorSlot)
             End If
-        ElseIf macro = True And system = False Then 'If user aborts, then set status to finish w/out changing defaults
+        ElseIf onStage = True And onRobot = False Then 'If user aborts, then set status to finish w/out changing defaults
             user = getUserResponse("ERROR DETECTED", thewafer.status.ErrorString & vbCrLf & "Retry, Release Vac, or Abort Cassette Cycle?" & vbCrLf & "(releasing the vacuum means the wafer will need to be removed from the stage manually)", New String() {"Retry", "Release", "Abort"})
             If user = "Abort" Then
                 RaiseEvent StatusUpdate("LoadWafers", "Operation cancelled", "")
@@ -425,7 +394,7 @@ Partial Public Class Core
             ElseIf user = "Retry" Then
                 'Code to bypass errors and try again
             End If
-        ElseIf macro = False And system = True Then 'If user aborts, then set status to finish w/out changing defaults
+        ElseIf onStage = False And onRobot = True Then 'If user aborts, then set status to finish w/out changing defaults
             user = getUserResponse("ERROR DETECTED", thewafer.status.ErrorString & vbCrLf & "Ignore or Abort Cassette Cycle?", New String() {"Ignore", "Abort"})
             If user = "Abort" Then
                 RaiseEvent StatusUpdate("LoadWafers", "Operation cancelled", "")
@@ -437,7 +406,7 @@ Partial Public Class Core
                 WaferOnRobot = thewafer
                 thewafer.done(Wafer.waferOperation.GetStage)
             End If
-        ElseIf macro = True And system = True Then
+        ElseIf onStage = True And onRobot = True Then
             user = getUserResponse("UNEXPECTED WAFER ON ROBOT", "Attempted to get wafer from stage, but an object was detected on the robot." & vbCrLf & "Must remove object from robot to continue." & vbCrLf & "Remove object and click Retry or Abort." & vbCrLf & "Retry or Abort Cassette Cycle?", New String() {"Retry", "Abort"})
             If user = "Abort" Then
                 RaiseEvent StatusUpdate("LoadWafers", "Operation cancelled", "")
@@ -449,17 +418,16 @@ Partial Public Class Core
     End Sub
     Public Sub handlePutCassetteError(ByVal thewafer As Wafer)
         Dim user As String = ""
-        Dim wafer, macro As Boolean
-        Dim system As Boolean = True
-        wafer = False
-        macro = False
-        ' Here system receives the end effector check. The stage and macro checks stay off because
-        ' their flags go in as False.
-        findwafer(wafer, system, macro, False)
-        If wafer = False Then
+        Dim checkOk, onStage As Boolean
+        Dim onRobot As Boolean = True
+        checkOk = False
+        onStage = False
+        ' The stage and macro checks stay off because their flags go in as False.
+        findwafer(checkOk, onRobot, onStage, False)
+        If checkOk = False Then
             Exit Sub
         End If
-        If system = False Then
+        If onRobot = False Then
             user = getUserResponse("UNEXPECTED WAFER STATE", "Error: " & thewafer.status.ErrorString & vbCrLf & "Ignore or Abort Cassette Cycle?" & vbCrLf, New String() {"Ignore", "Abort"})
             If user = "Abort" Then
                 'If user aborts, then set status to finish w/out changing defaults
@@ -482,17 +450,16 @@ Partial Public Class Core
     End Sub
     Public Sub handleGetMacroError(ByVal theWafer As Wafer)
         Dim user As String = ""
-        Dim waferFound, system, macro As Boolean
-        waferFound = True
-        macro = True
-        system = True
-        ' Here system receives the end effector check and macro the macro sensor. The literal
-        ' False leaves the stage vacuum unread.
-        findwafer(waferFound, system, False, macro)
-        If waferFound = False Then
+        Dim checkOk, onRobot, onMacro As Boolean
+        checkOk = True
+        onMacro = True
+        onRobot = True
+        ' The literal False leaves the stage vacuum unread.
+        findwafer(checkOk, onRobot, False, onMacro)
+        If checkOk = False Then
             Exit Sub
         End If
-        If macro = False And system = False Then
+        If onMacro = False And onRobot = False Then
             user = getUserResponse("No Wafer on Macro", "Attempted to get wafer from macro, but no wafer was detected." & vbCrLf & "Ignore or Abort Cassette Cycle?", New String() {"Ignore", "Abort"})
             If user = "Abort" Then
                 RaiseEvent StatusUpdate("LoadWafers", "Operation cancelled", "")
@@ -502,7 +469,7 @@ Partial Public Class Core
                 WaferOnMacro = Nothing
                 setSlotIndicatorColor(theWafer.slot, configs.ErrorSlot)
             End If
-        ElseIf macro = True And system = False Then 'If user aborts, then set status to finish w/out changing defaults
+        ElseIf onMacro = True And onRobot = False Then 'If user aborts, then set status to finish w/out changing defaults
             user = getUserResponse("ERROR DETECTED", theWafer.status.ErrorString & vbCrLf & "Retry, Release, or Abort Cassette Cycle?" & vbCrLf & "(releasing means the wafer will need to be removed manually, system will pick up wafer)", New String() {"Retry", "Release", "Abort"})
             If user = "Abort" Then
                 RaiseEvent StatusUpdate("LoadWafers", "Operation cancelled", "")
@@ -514,7 +481,7 @@ Partial Public Class Core
             ElseIf user = "Retry" Then
                 'Code to bypass errors and try again
             End If
-        ElseIf macro = False And system = True Then
+        ElseIf onMacro = False And onRobot = True Then
             user = getUserResponse("ERROR DETECTED", theWafer.status.ErrorString & vbCrLf & "Ignore or Abort Cassette Cycle?", New String() {"Ignore", "Abort"})
             If user = "Abort" Then
                 RaiseEvent StatusUpdate("LoadWafers", "Operation cancelled", "")
@@ -526,7 +493,7 @@ Partial Public Class Core
                 WaferOnRobot = theWafer
                 theWafer.done(Wafer.waferOperation.GetMacro)
             End If
-        ElseIf macro = True And system = True Then
+        ElseIf onMacro = True And onRobot = True Then
             user = getUserResponse("UNEXPECTED WAFER ON ROBOT", "Attempted to get wafer from macro, but an object was detected on the robot." & vbCrLf & "Must remove object from robot to continue." & vbCrLf & "Remove object and click Retry or Abort." & vbCrLf & "Retry or Abort Cassette Cycle?", New String() {"Retry", "Abort"})
             If user = "Abort" Then
                 RaiseEvent StatusUpdate("LoadWafers", "Operation cancelled", "")

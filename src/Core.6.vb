@@ -167,7 +167,7 @@ Partial Public Class Core
                 setSlotIndicatorColor(theWafer.slot, configs.InprocessSlot)
                 ' This entry is shared by every wafer, so it is reset before the move to clear the
                 ' previous wafer's error.
-                theWafer.status = theStatus(3)
+                theWafer.status = theStatus(Wafer.waferOperation.GetStage)
                 theWafer.status.reset()
                 fl.GetWaferStage(theWafer.status)
                 If Not theWafer.status.HadError Then
@@ -218,7 +218,7 @@ Partial Public Class Core
             RaiseEvent SubStatusUpdate("Putting wafer in cassette slot " & theWafer.slot.ToString() & ", please wait...", -1)
             SyncLock theWafer
                 setSlotIndicatorColor(theWafer.slot, configs.InprocessSlot)
-                theWafer.status = theStatus(2)
+                theWafer.status = theStatus(Wafer.waferOperation.PutCassette)
                 theWafer.status.reset()
                 ' The arm moves only when this slot is enabled for the current cassette under the
                 ' active settings set.
@@ -325,7 +325,7 @@ Partial Public Class Core
             RaiseEvent SubStatusUpdate("Getting wafer from macro inspection station, please wait...", -1)
             SyncLock theWafer
                 setSlotIndicatorColor(theWafer.slot, configs.InprocessSlot)
-                theWafer.status = theStatus(5)
+                theWafer.status = theStatus(Wafer.waferOperation.GetMacro)
                 theWafer.status.reset()
                 ' The wafer is flipped while fetched only when the bottom stage is enabled,
                 ' backside inspection is still pending and the cycle is not quitting. flipped is
@@ -352,7 +352,7 @@ Partial Public Class Core
             RaiseEvent SubStatusUpdate("Putting wafer on the stage, please wait...", -1)
             SyncLock theWafer
                 setSlotIndicatorColor(theWafer.slot, configs.InprocessSlot)
-                theWafer.status = theStatus(4)
+                theWafer.status = theStatus(Wafer.waferOperation.PutStage)
                 theWafer.status.reset()
                 fl.PutWaferStage(theWafer.status)
                 If Not theWafer.status.HadError Then
@@ -397,7 +397,7 @@ Partial Public Class Core
         RaiseEvent SubStatusUpdate("Fetch sample from slot: " & theWafer.slot.ToString() & " Please wait...", -1)
         SyncLock theWafer
             setSlotIndicatorColor(theWafer.slot, configs.InprocessSlot)
-            theWafer.status = theStatus(1)
+            theWafer.status = theStatus(Wafer.waferOperation.GetCassette)
             theWafer.status.reset()
             ' The fetch gets the wafer's flipped state, so a wafer flipped earlier is handled with
             ' that orientation.
@@ -416,7 +416,7 @@ Partial Public Class Core
             RaiseEvent SubStatusUpdate("Putting wafer on the macro inspection station, please wait...", -1)
             SyncLock theWafer
                 setSlotIndicatorColor(theWafer.slot, configs.InprocessSlot)
-                theWafer.status = theStatus(6)
+                theWafer.status = theStatus(Wafer.waferOperation.PutMacro)
                 theWafer.status.reset()
                 ' Placement uses the flipped state that GetMacro recorded.
                 If theWafer.flipped Then

@@ -7,10 +7,10 @@ Partial Public Class Core
 
 #Region "Cassette Handling"
 
-    Public Delegate Sub StatusUpdateEventHandler(ByVal [sender] As String, ByVal message As String, ByVal [detail] As String)
+    Public Delegate Sub StatusUpdateEventHandler(ByVal sender As String, ByVal message As String, ByVal detail As String)
     Public Delegate Sub SubStatusUpdateEventHandler(ByVal message As String, ByVal timer As Integer)
     Public Delegate Sub EnableCheckBoxEventHandler(ByVal slot As Integer, ByVal enabled As Boolean)
-    Public Delegate Sub CheckCheckBoxEventHandler(ByVal slot As Integer, ByVal [checked] As Boolean)
+    Public Delegate Sub CheckCheckBoxEventHandler(ByVal slot As Integer, ByVal checked As Boolean)
     Public Delegate Sub SetCheckboxTextEventHandler(ByVal slot As Integer, ByVal text As String)
     Public Delegate Sub SetCheckboxColorEventHandler(ByVal slot As Integer, ByVal forColor As Color, ByVal backcolor As Color)
 
@@ -235,7 +235,7 @@ Partial Public Class Core
         DoingSetup = True
         ' The cassette status is only flagged here; unlike the three wafers below, nothing waits
         ' for it to stop running.
-        theStatus(Enums.Position.CASSETTE).Cancelled = True
+        theStatus(waferOperation.GetCassette).Cancelled = True
         If Not WaferOnMacro Is Nothing Then
             WaferOnMacro.status.Cancelled = True
         End If
@@ -496,7 +496,7 @@ Partial Public Class Core
                 prepareContextMenu(slot)
             Next
         Else
-            Dim recipe As SlotRecipe = CType(configs.recipes.Item(selectedindex), SlotRecipe)
+            Dim recipe As SlotRecipe = configs.recipes.Item(selectedindex)
             For slot = 1 To 25
                 cassette(slot).TopStageEnabled = recipe.getSlotTopStage(slot)
                 cassette(slot).BottomStageEnabled = recipe.getSlotBackStage(slot)
