@@ -103,13 +103,11 @@ Public Class ActionStatus
     ''' </summary>
     Function checkForPauseOrCancellation() As Boolean
         Dim tempPaused As Boolean = True
-        Dim tempCancelled As Boolean = Nothing
 
         While Paused And Not Cancelled
 
             SyncLock Me
                 tempPaused = Paused()
-                tempCancelled = Cancelled()
             End SyncLock
 
             If tempPaused Then Sleep(50)

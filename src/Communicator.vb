@@ -94,7 +94,7 @@ Public Class Communicator
     'Sends the command string followed by a return ("\n") character over serial to the drive specified by "drive". Waits for a response and returns it as a string
     Public Function SendCommand(ByVal drive As Drive, ByVal command As String, Optional ByVal timeout As Integer = 100) As String
         Dim resp As String = ""
-        Dim actualcmd As String = ""
+        Dim promptReply As String = ""
         Dim time_send As DateTime
         SyncLock (Me.sendlock)
             serial.Write(vbLf & drive.ToString() & command & vbLf)
@@ -123,7 +123,7 @@ Public Class Communicator
                     configs.AutoCheckPowered = True
                 End If
             End If
-            actualcmd = resp
+            promptReply = resp
             Dim t As String = serial.ReadExisting
             ' Second phase: keep reading while data still arrives or the echo of the command is
             ' missing. Here timeout counts 50 ms polls rather than milliseconds, so a timeout of
@@ -141,10 +141,10 @@ Public Class Communicator
         End SyncLock
         ' DEBUG when the second phase added nothing. NORMAL when more data came in after the
         ' prompt.
-        If actualcmd.Equals(resp) Then
+        If promptReply.Equals(resp) Then
             logs.log("Wrote:" & drive.ToString & command & "Read:" & resp, "Comm", LogPriority.DEBUG, time_send)
         Else
-            logs.log("Wrote:" & drive.ToString & command & "Read:" & resp & "(" & actualcmd & ") on loop exit", "Comm", LogPriority.NORMAL, time_send)
+            logs.log("Wrote:" & drive.ToString & command & "Read:" & resp & "(" & promptReply & ") on loop exit", "Comm", LogPriority.NORMAL, time_send)
         End If
         Return resp
     End Function
@@ -162,20 +162,20 @@ Public Class Communicator
 
     Public Function readStringVariable(ByVal drive As Drive, ByVal variable As String) As String
         Dim printcommand As String
-        If drive = ENUMS.Drive.E Then
+        If drive = Enums.Drive.E Then
             printcommand = ElevatorPrint
         Else
             printcommand = "PR "
         End If
         Dim tries As Integer = 0
         Dim ret As String = ""
-        Dim initial_timeout As Integer = 120
+        Dim attemptTimeout As Integer = 120
         SyncLock (Me.sendlock)
             ' Up to 5 attempts with timeouts of 120, 160, 200, 240 and 280 ms. The lock is held
             ' across every attempt. Parse failures are retried too.
             While tries < 5
                 Try
-                    ret = readVarInternals(drive, printcommand & variable, initial_timeout)
+                    ret = readVarInternals(drive, printcommand & variable, attemptTimeout)
                     logs.log("Read Value " & ret & " for variable " & variable & " on drive " & drive.ToString, "Comm", LogPriority.DEBUG)
                     tries = 5
                 Catch ex As Exception
@@ -185,7 +185,7 @@ Public Class Communicator
                         Throw ex
                     End If
                     tries += 1
-                    initial_timeout += 40
+                    attemptTimeout += 40
                     If (tries > 4) Then
                         Throw ex
                     End If
@@ -197,18 +197,18 @@ Public Class Communicator
 
     Public Function readLongVariable(ByVal drive As Drive, ByVal variable As String) As Long
         Dim printcommand As String
-        If drive = ENUMS.Drive.E Then
+        If drive = Enums.Drive.E Then
             printcommand = ElevatorPrint
         Else
             printcommand = "PR "
         End If
         Dim tries As Integer = 0
         Dim ret As Long
-        Dim initial_timeout As Integer = 120
+        Dim attemptTimeout As Integer = 120
         SyncLock (Me.sendlock)
             While tries < 5
                 Try
-                    ret = Long.Parse(readVarInternals(drive, printcommand & variable, initial_timeout))
+                    ret = Long.Parse(readVarInternals(drive, printcommand & variable, attemptTimeout))
                     logs.log("Read Value " & ret.ToString & " for variable " & variable & " on drive " & drive.ToString, "Comm", LogPriority.DEBUG)
                     tries = 5
                 Catch ex As Exception
@@ -216,7 +216,7 @@ Public Class Communicator
                         Throw ex
                     End If
                     tries += 1
-                    initial_timeout += 40
+                    attemptTimeout += 40
                     If (tries > 4) Then
                         Throw ex
                     End If
@@ -228,18 +228,18 @@ Public Class Communicator
 
     Public Function readDoubleVariable(ByVal drive As Drive, ByVal variable As String) As Double
         Dim printcommand As String
-        If drive = ENUMS.Drive.E Then
+        If drive = Enums.Drive.E Then
             printcommand = ElevatorPrint
         Else
             printcommand = "PR "
         End If
         Dim tries As Integer = 0
         Dim ret As Double
-        Dim initial_timeout As Integer = 120
+        Dim attemptTimeout As Integer = 120
         SyncLock (Me.sendlock)
             While tries < 5
                 Try
-                    ret = Double.Parse(readVarInternals(drive, printcommand & variable, initial_timeout))
+                    ret = Double.Parse(readVarInternals(drive, printcommand & variable, attemptTimeout))
                     logs.log("Read Value " & ret.ToString & " for variable " & variable & " on drive " & drive.ToString, "Comm", LogPriority.DEBUG)
                     tries = 5
                 Catch ex As Exception
@@ -247,7 +247,7 @@ Public Class Communicator
                         Throw ex
                     End If
                     tries += 1
-                    initial_timeout += 40
+                    attemptTimeout += 40
                     If (tries > 4) Then
                         Throw ex
                     End If
@@ -258,7 +258,7 @@ Public Class Communicator
     End Function
 
     'Generic method used by the specialized methods above for inputting numeric data over serial
-    Private Function readVarInternals(ByVal d As ENUMS.Drive, ByVal command As String, ByVal timeout As Integer) As String
+    Private Function readVarInternals(ByVal d As Enums.Drive, ByVal command As String, ByVal timeout As Integer) As String
         Dim ret As String = SendCommand(d, command, timeout)
 
         ' Skips leading noise up to the echoed drive name. If the name never appears, this stops
@@ -278,7 +278,7 @@ Public Class Communicator
         Return ret.Remove(0, command.Length + 1).Trim()
     End Function
 
-    Sub CheckEncoder(ByVal d As ENUMS.Drive)
+    Sub CheckEncoder(ByVal d As Enums.Drive)
         If configs.DoEncoderChecks Then
             Dim ctr As Double = readDoubleVariable(d, "CTR2")
             Dim pos As Double = readDoubleVariable(d, "POS")
@@ -294,7 +294,7 @@ Public Class Communicator
 
     Function ReadIO(ByVal loc As IOLocation) As Integer
         Dim command As String
-        If (Configuration.IODrive(loc) = ENUMS.Drive.E) Then
+        If (Configuration.IODrive(loc) = Enums.Drive.E) Then
             command = "IO "
         Else
             command = "I"
@@ -307,7 +307,7 @@ Public Class Communicator
         Dim ret_state(size) As Integer
         Dim drives(size) As Drive
         Dim ios(size) As Integer
-        Dim base(size) As Integer
+        Dim bank(size) As Integer
 
         For i = 0 To size
             ret_state(i) = -1
@@ -318,40 +318,40 @@ Public Class Communicator
             ' gets its own bank 8, which is never read as a group. Inputs 1 to 4 and 6 to 10 go to
             ' bank 7. Zero or negative numbers are never read and stay -1.
             If ios(i) > 10 Then
-                base(i) = ios(i) \ 10
+                bank(i) = ios(i) \ 10
             ElseIf ios(i) = 5 Then
-                base(i) = 8
+                bank(i) = 8
             ElseIf ios(i) > 0 Then
-                base(i) = 7
+                bank(i) = 7
             Else
-                base(i) = 0
+                bank(i) = 0
             End If
         Next
 
         For i = 0 To size
             ' Entries already filled by an earlier group read are no longer -1, so each bank is
             ' queried once.
-            If ret_state(i) = -1 And base(i) <> 0 Then
+            If ret_state(i) = -1 And bank(i) <> 0 Then
                 Dim grouped As Boolean = False
                 For j = i + 1 To size
-                    If (drives(i) = drives(j)) And (base(i) = base(j)) Then
+                    If (drives(i) = drives(j)) And (bank(i) = bank(j)) Then
                         grouped = True
                         Exit For
                     End If
                 Next
 
-                If grouped And base(i) <> 8 Then
+                If grouped And bank(i) <> 8 Then
                     'ILs case
                     Dim cmd As String
-                    If (drives(i) = ENUMS.Drive.E) Then
-                        cmd = "IO " & base(i).ToString & "0"
+                    If (drives(i) = Enums.Drive.E) Then
+                        cmd = "IO " & bank(i).ToString & "0"
                     Else
                         cmd = "IL"
                     End If
                     Dim state As Long = readLongVariable(drives(i), cmd)
                     'now convert state into various Is
                     For j = i To size
-                        If (drives(i) = drives(j)) And (base(i) = base(j)) Then
+                        If (drives(i) = drives(j)) And (bank(i) = bank(j)) Then
                             ' Takes bit (n Mod 10), counting from 1, out of the group state.
                             ' Example: io 23 with state 22 (binary 10110): 22 Mod 8 = 6, 6 \ 4 =
                             ' 1.
@@ -361,7 +361,7 @@ Public Class Communicator
                 Else
                     'I case
                     Dim cmd As String
-                    If (drives(i) = ENUMS.Drive.E) Then
+                    If (drives(i) = Enums.Drive.E) Then
                         cmd = "IO " & ios(i).ToString
                     Else
                         cmd = "I" & ios(i).ToString
@@ -402,7 +402,7 @@ Public Class Communicator
 
 #Region "IO setup and query"
     Public Sub setupIO(ByVal loc As IOLocation, ByVal type As IOType, ByVal activeHigh As Boolean, Optional ByVal ignoreResponse As Boolean = False)
-        Dim d As ENUMS.Drive = Configuration.IODrive(loc)
+        Dim d As Enums.Drive = Configuration.IODrive(loc)
         ' IOs on drives that did not answer discovery are skipped without error.
         If Not configs.ValidDriveNames.Contains(d) Then
             Return
@@ -427,9 +427,9 @@ Public Class Communicator
     End Sub
 
     Sub setIO(ByVal loc As IOLocation, ByVal state As Integer)
-        Dim d As ENUMS.Drive = Configuration.IODrive(loc)
+        Dim d As Enums.Drive = Configuration.IODrive(loc)
 
-        If (d = ENUMS.Drive.E) Then
+        If (d = Enums.Drive.E) Then
             SendCommand(d, "IO " & Configuration.IONumber(loc).ToString & "=" & state.ToString, 100)
         Else
             SendCommand(d, "O" & Configuration.IONumber(loc).ToString & "=" & state.ToString, 100)
@@ -438,28 +438,28 @@ Public Class Communicator
     End Sub
 
     Sub setupVacuumIOs()
-        For Each v As ENUMS.Vac In [Enum].GetValues(GetType(ENUMS.Vac))
-            setupIO(configs.VacInputs(v), ENUMS.IOType.input, False)
-            setupIO(configs.VacOutputs(v), ENUMS.IOType.output, False)
+        For Each v As Enums.Vac In [Enum].GetValues(GetType(Enums.Vac))
+            setupIO(configs.VacInputs(v), Enums.IOType.input, False)
+            setupIO(configs.VacOutputs(v), Enums.IOType.output, False)
         Next
-        setupIO(configs.SystemVacSensor, ENUMS.IOType.input, False)
-        setupIO(configs.DriveMinusLimit(ENUMS.Drive.T), ENUMS.IOType.input, True)
+        setupIO(configs.SystemVacSensor, Enums.IOType.input, False)
+        setupIO(configs.DriveMinusLimit(Enums.Drive.T), Enums.IOType.input, True)
     End Sub
 
     Sub setupCassetteIOs()
-        For Each s As ENUMS.CassetteSwitch In [Enum].GetValues(GetType(ENUMS.CassetteSwitch))
-            setupIO(configs.CassetteSwitchIO(s), ENUMS.IOType.input, True)
+        For Each s As Enums.CassetteSwitch In [Enum].GetValues(GetType(Enums.CassetteSwitch))
+            setupIO(configs.CassetteSwitchIO(s), Enums.IOType.input, True)
         Next
     End Sub
 
     Sub setupMiscIOs()
-        setupIO(configs.mapper_enable_io, ENUMS.IOType.output, False)
+        setupIO(configs.mapper_enable_io, Enums.IOType.output, False)
         ' Idle state of the mapper enable is 1. The scan sets it to 0 and restores 1 afterwards.
         setIO(configs.mapper_enable_io, 1)
-        For Each p As ENUMS.Position In [Enum].GetValues(GetType(ENUMS.Position))
-            For Each l As ENUMS.IOLocation In [Enum].GetValues(GetType(ENUMS.IOLocation))
+        For Each p As Enums.Position In [Enum].GetValues(GetType(Enums.Position))
+            For Each l As Enums.IOLocation In [Enum].GetValues(GetType(Enums.IOLocation))
                 If Not configs.PositionInterlockIOs(p, l) Is Nothing Then
-                    setupIO(l, ENUMS.IOType.input, True)
+                    setupIO(l, Enums.IOType.input, True)
                 End If
             Next
         Next
@@ -471,9 +471,9 @@ Public Class Communicator
         Me.setupMiscIOs()
     End Sub
 
-    Public Function getCassetteSizeSwitch() As ENUMS.CassetteSwitch
-        Dim states As Integer() = ReadIO(New ENUMS.IOLocation() {configs.CassetteSwitchIO(32), configs.CassetteSwitchIO(16), configs.CassetteSwitchIO(8), configs.CassetteSwitchIO(4), configs.CassetteSwitchIO(2), configs.CassetteSwitchIO(1)})
-        Dim toRet As ENUMS.CassetteSwitch = ENUMS.CassetteSwitch.NONE
+    Public Function getCassetteSizeSwitch() As Enums.CassetteSwitch
+        Dim states As Integer() = ReadIO(New Enums.IOLocation() {configs.CassetteSwitchIO(Enums.CassetteSwitch.S_8), configs.CassetteSwitchIO(Enums.CassetteSwitch.S_6), configs.CassetteSwitchIO(Enums.CassetteSwitch.S_5), configs.CassetteSwitchIO(Enums.CassetteSwitch.S_4), configs.CassetteSwitchIO(Enums.CassetteSwitch.S_3), configs.CassetteSwitchIO(Enums.CassetteSwitch.HBAR)})
+        Dim toRet As Enums.CassetteSwitch = Enums.CassetteSwitch.NONE
         ' Each switch that reads 0 adds its weight to NONE. Example: switches 16 and 2 at 0 give
         ' NONE + 18.
         If states(0) = 0 Then toRet += 32
@@ -483,13 +483,13 @@ Public Class Communicator
         If states(4) = 0 Then toRet += 2
         If states(5) = 0 Then toRet += 1
         ' No switch pressed is no cassette, which the callers know as -1.
-        If toRet = ENUMS.CassetteSwitch.NONE Then toRet = -1
+        If toRet = Enums.CassetteSwitch.NONE Then toRet = -1
         Return toRet
     End Function
 #End Region
 
 #Region "Common Drive Actions"
-    Public Function RunMapperProgramLynx(ByVal d As ENUMS.Drive) As Object
+    Public Function RunMapperProgramLynx(ByVal d As Enums.Drive) As Object
         ' Scan time is distance / speed + 0.5 s. Example: start 1000, end 21000, speed 10000 gives
         ' 2.5 s of reading.
         Dim expected_runtime As Double = Math.Abs(configs.MapperEndHeight(configs.CurrentCassette)(configs.altSettingsIndex) - configs.MapperStartHeight(configs.CurrentCassette)(configs.altSettingsIndex)) / configs.MapperSpeed(configs.CurrentCassette)(configs.altSettingsIndex) + 0.5
@@ -505,7 +505,7 @@ Public Class Communicator
             ' Switches the sensor into program mode without waiting for a reply. SendNoResponse
             ' retakes sendlock, which this thread already holds, so no other command can
             ' interleave during the scan.
-            setupIO(configs.mapper_sensor_io, ENUMS.IOType.run_program, False, True)
+            setupIO(configs.mapper_sensor_io, Enums.IOType.run_program, False, True)
             tim = Now.AddSeconds(expected_runtime)
 
             While Now < tim
@@ -522,8 +522,8 @@ Public Class Communicator
         logs.log("Trimmed off " & tReturn.Substring(0, cut), "Comm", LogPriority.DEBUG)
         ' Restores the normal speed from the elevator's MOTORPITCH value. setDriveVariables never
         ' writes that value as a variable.
-        Me.SendCommand(d, "VM=" & configs.DriveVariables(ENUMS.Drive.E, ENUMS.DriveVariable.MOTORPITCH), 100)
-        setupIO(configs.mapper_sensor_io, ENUMS.IOType.input, False, False)
+        Me.SendCommand(d, "VM=" & configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.MOTORPITCH), 100)
+        setupIO(configs.mapper_sensor_io, Enums.IOType.input, False, False)
         setIO(configs.mapper_enable_io, 1)
         ' Runs after the sensor and enable output are restored, so an encoder error throws with
         ' the IOs already back in their idle state.
@@ -595,7 +595,7 @@ Public Class Communicator
 #End Region
 
 #Region "Vacuum Operations"
-    Sub SetVacuum(ByVal valve As ENUMS.Vac, ByVal state As Boolean)
+    Sub SetVacuum(ByVal valve As Enums.Vac, ByVal state As Boolean)
         Dim ValString As String = "0"
         If state Then
             ValString = "1"
@@ -607,7 +607,6 @@ Public Class Communicator
 
     'Returns true if it finds the vacuum
     Function checkSystemVac() As Boolean
-        Dim state As Boolean = False
         ' ReadIO's integer is held as a string. Any value other than "0", including -1, counts as
         ' vacuum present.
         Dim ret As String = ReadIO(configs.SystemVacSensor)
@@ -626,7 +625,7 @@ Public Class Communicator
     End Function
 
     'Checks for vacuum status, and returns true if it finds something
-    Public Function CheckVacuum(ByVal valve As ENUMS.Vac) As Boolean
+    Public Function CheckVacuum(ByVal valve As Enums.Vac) As Boolean
         Dim return_value As Boolean = False
         Dim msg As String = "Failed to check for object(s) on " & valve.ToString
         Dim state As String = "0"
@@ -672,12 +671,12 @@ Public Class Communicator
     End Function
 
     Sub checkAllVacuum()
-        For Each v As ENUMS.Vac In [Enum].GetValues(GetType(ENUMS.Vac))
+        For Each v As Enums.Vac In [Enum].GetValues(GetType(Enums.Vac))
             CheckVacuum(v)
         Next
     End Sub
 
-    Public Function ReadVacuum(ByVal valve As ENUMS.Vac) As Boolean
+    Public Function ReadVacuum(ByVal valve As Enums.Vac) As Boolean
         Dim return_value As Boolean = False
         ' Any reading other than 0 or 1 returns False.
         Select Case ReadIO(configs.VacInputs(valve))
@@ -689,7 +688,7 @@ Public Class Communicator
         Return return_value
     End Function
 
-    Public Function VerifyVacuumOutput(ByVal valve As ENUMS.Vac) As Boolean
+    Public Function VerifyVacuumOutput(ByVal valve As Enums.Vac) As Boolean
         Dim return_value As Boolean = False
 
         Select Case ReadIO(configs.VacOutputs(valve))
@@ -702,11 +701,11 @@ Public Class Communicator
     End Function
 
     Public Function readAllVacuum() As Boolean()
-        Dim vacs(System.Enum.GetValues(GetType(ENUMS.Vac)).Length - 1) As Boolean
+        Dim vacs(System.Enum.GetValues(GetType(Enums.Vac)).Length - 1) As Boolean
         ' Assumes VacInputs, taken as an array, is ordered like the Vac enum values, because
         ' result i is stored as vacs(i).
         Dim state() As Integer = ReadIO(configs.VacInputs)
-        For i = 0 To System.Enum.GetValues(GetType(ENUMS.Vac)).Length - 1
+        For i = 0 To System.Enum.GetValues(GetType(Enums.Vac)).Length - 1
             Select Case state(i)
                 Case 1
                     vacs(i) = True
@@ -721,14 +720,14 @@ Public Class Communicator
 #Region "Drive initialization"
     'Initializes the DriveVariables onto a particular drive
     Sub setDriveVariables(ByVal d As Drive)
-        If d = ENUMS.Drive.E Then
+        If d = Enums.Drive.E Then
             setLynxDriveVariables(d)
             Return
         End If
-        For Each v As ENUMS.DriveVariable In [Enum].GetValues(GetType(ENUMS.DriveVariable))
+        For Each v As Enums.DriveVariable In [Enum].GetValues(GetType(Enums.DriveVariable))
             ' MOTORPITCH is not sent to the drive; it is only read back as the restore speed after
             ' a scan.
-            If Not configs.DriveVariables(d, v) Is Nothing And (v <> ENUMS.DriveVariable.MOTORPITCH) Then
+            If Not configs.DriveVariables(d, v) Is Nothing And (v <> Enums.DriveVariable.MOTORPITCH) Then
                 Me.SendCommand(d, v.ToString & " = " & configs.DriveVariables(d, v), 100)
             End If
         Next
@@ -834,47 +833,47 @@ Public Class Communicator
     Private Sub setLynxDriveVariables(ByVal d As Drive)
         ' Walks the DriveVariable values but names each one through LynxVariable, so the text sent
         ' comes from LynxVariable.
-        For Each v As ENUMS.LynxVariable In [Enum].GetValues(GetType(ENUMS.DriveVariable))
+        For Each v As Enums.LynxVariable In [Enum].GetValues(GetType(Enums.DriveVariable))
             If Not configs.DriveVariables(d, v) Is Nothing Then
                 Me.SendCommand(d, v.ToString & " = " & configs.DriveVariables(d, v), 100)
             End If
         Next
 
-        setupIO(configs.DrivePlusLimit(d), ENUMS.IOType.plus_limit, configs.DriveLimitActiveHigh(d))
-        setupIO(configs.DriveMinusLimit(d), ENUMS.IOType.minus_limit, configs.DriveLimitActiveHigh(d))
+        setupIO(configs.DrivePlusLimit(d), Enums.IOType.plus_limit, configs.DriveLimitActiveHigh(d))
+        setupIO(configs.DriveMinusLimit(d), Enums.IOType.minus_limit, configs.DriveLimitActiveHigh(d))
         ' The scan program is only loaded when the mapper sensor sits on the elevator drive, by
         ' enum name prefix.
         If (configs.mapper_sensor_io.ToString.StartsWith("E")) Then
             SyncLock (Me.sendlock)
                 ' ENDMAP is declared here with 1. RunMapperProgramLynx overwrites it before every
                 ' scan.
-                Me.SendCommand(ENUMS.Drive.E, "VAR ENDMAP = 1", 100)
+                Me.SendCommand(Enums.Drive.E, "VAR ENDMAP = 1", 100)
                 ' Raw writes carry the "E" prefix by hand. Their replies are not read here; they
                 ' stay buffered until the closing "PGM" SendCommand.
                 serial.Write(vbLf & "EPGM 1" & vbLf)
                 Thread.Sleep(250)
                 serial.Write(vbLf & "E" & ElevatorPrint & " POS" & vbLf)
                 Thread.Sleep(50)
-                serial.Write(vbLf & "EBR DUMPIT, IO " & configs.IONumber(configs.DriveMinusLimit(d)).ToString & " = 1" & vbLf)
+                serial.Write(vbLf & "EBR DUMPIT, IO " & Configuration.IONumber(configs.DriveMinusLimit(d)).ToString & " = 1" & vbLf)
                 Thread.Sleep(50)
                 serial.Write(vbLf & "EBR KEEPIT, ENDMAP < POS" & vbLf)
                 Thread.Sleep(50)
                 serial.Write(vbLf & "ELBL DUMPIT" & vbLf)
                 Thread.Sleep(50)
-                serial.Write(vbLf & "EIOS " & configs.IONumber(configs.mapper_sensor_io).ToString & "=0,0,0,0,0,0" & vbLf)
+                serial.Write(vbLf & "EIOS " & Configuration.IONumber(configs.mapper_sensor_io).ToString & "=0,0,0,0,0,0" & vbLf)
                 Thread.Sleep(50)
                 serial.Write(vbLf & "ELBL KEEPIT" & vbLf)
                 Thread.Sleep(50)
                 serial.Write(vbLf & "EEND" & vbLf)
                 Thread.Sleep(50)
-                Me.SendCommand(ENUMS.Drive.E, "PGM", 500)
+                Me.SendCommand(Enums.Drive.E, "PGM", 500)
             End SyncLock
         End If
     End Sub
 
     Public Sub setAllDriveVariables()
         ' Only drives found by discoverDrives are set up.
-        For Each d As ENUMS.Drive In configs.ValidDriveNames
+        For Each d As Enums.Drive In configs.ValidDriveNames
             Me.setDriveVariables(d)
         Next
         logs.log("All Drives Initialized.", "Comm", LogPriority.DEBUG)
@@ -889,7 +888,7 @@ Public Class Communicator
         SyncLock (Me.sendlock)
             ' Goes out with no drive name, ESC first, then both stop commands in one write. It
             ' waits for sendlock, so it cannot go out during a scan that holds the lock.
-            serial.Write("" & Chr(27) & vbLf & vbLf & "*SLEW 0" & vbLf & vbLf & "*SL 0" & vbLf)
+            serial.Write(Chr(27) & vbLf & vbLf & "*SLEW 0" & vbLf & vbLf & "*SL 0" & vbLf)
             Thread.Sleep(200)
             resp = serial.ReadExisting()
         End SyncLock

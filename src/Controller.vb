@@ -148,18 +148,18 @@ Public Class Controller
         comm.setupIO(configs.DriveMinusLimit(d), Enums.IOType.minus_limit, configs.DriveLimitActiveHigh(d), False)
 
         ' One 15-second deadline covers both escape loops.
-        Dim starting As DateTime = Now.AddSeconds(15)
+        Dim deadline As DateTime = Now.AddSeconds(15)
         ' SLEW is resent every 100 ms while the switch stays active.
-        While comm.ReadIO(configs.DriveMinusLimit(d)) = 1 And Now < starting
+        While comm.ReadIO(configs.DriveMinusLimit(d)) = 1 And Now < deadline
             comm.SendCommand(d, "SLEW " & configs.DriveHomeFastSpeed(d).ToString, 100)
             Threading.Thread.Sleep(100)
         End While
-        While comm.ReadIO(configs.DrivePlusLimit(d)) = 1 And Now < starting
+        While comm.ReadIO(configs.DrivePlusLimit(d)) = 1 And Now < deadline
             comm.SendCommand(d, "SLEW -" & configs.DriveHomeFastSpeed(d).ToString, 100)
             Threading.Thread.Sleep(100)
         End While
 
-        If Now > starting Then
+        If Now > deadline Then
             Throw New TimeoutException("Failed to exit limit switch.")
         End If
 
@@ -204,14 +204,14 @@ Public Class Controller
         comm.setupIO(configs.DrivePlusLimit(d), Enums.IOType.input, configs.DriveLimitActiveHigh(d), False)
         comm.setupIO(configs.DriveMinusLimit(d), Enums.IOType.input, configs.DriveLimitActiveHigh(d), False)
 
-        Dim stage As Boolean = False ' was in backout stage
+        Dim minusLimitArmed As Boolean = False
 
-        ' While the plus input is active the minus limit is armed. stage records whether it is, so
-        ' setupIO is only sent on a change.
+        ' While the plus input is active the minus limit is armed. minusLimitArmed records whether
+        ' it is, so setupIO is only sent on a change.
         If comm.ReadIO(configs.DrivePlusLimit(d)) = 1 Then
 
             comm.setupIO(configs.DriveMinusLimit(d), Enums.IOType.minus_limit, configs.DriveLimitActiveHigh(d), False)
-            stage = True
+            minusLimitArmed = True
 
             logs.log("now limitized", "Controller", Enums.LogPriority.DEBUG)
         End If
@@ -227,18 +227,18 @@ Public Class Controller
         While comm.readStringVariable(d, "MV") = "1"
             ' limitize
             If comm.ReadIO(configs.DrivePlusLimit(d)) = 1 Then
-                If Not stage Then
+                If Not minusLimitArmed Then
 
                     comm.setupIO(configs.DriveMinusLimit(d), Enums.IOType.minus_limit, configs.DriveLimitActiveHigh(d), False)
-                    stage = True
+                    minusLimitArmed = True
                     logs.log("now limitized", "Controller", Enums.LogPriority.DEBUG)
                 End If
 
             Else 'off
-                If stage Then
+                If minusLimitArmed Then
                     comm.setupIO(configs.DriveMinusLimit(d), Enums.IOType.input, configs.DriveLimitActiveHigh(d), False)
 
-                    stage = False
+                    minusLimitArmed = False
 
                     logs.log("now not limitized", "Controller", Enums.LogPriority.DEBUG)
                 End If
@@ -346,9 +346,9 @@ Public Class Controller
 
             MoveDrivetoAltPos(Enums.Drive.T, p, finalpos)
 
-            ' Restores the normal VM from DriveVariables(T, 2). An exception in the slow move
+            ' Restores the normal VM from DriveVariables(T, VM). An exception in the slow move
             ' skips this and leaves the slow speed set.
-            comm.SendCommand(Enums.Drive.T, "VM=" & configs.DriveVariables(Enums.Drive.T, 2), 100)
+            comm.SendCommand(Enums.Drive.T, "VM=" & configs.DriveVariables(Enums.Drive.T, Enums.DriveVariable.VM), 100)
 
         End If
     End Sub
@@ -491,10 +491,10 @@ Public Class Controller
             Dim command As String = "HC=0"
             If enabled Then
                 ' Enabled without a configured value sends HC=5; disabled always sends HC=0.
-                If (configs.DriveVariables(d, 3) Is Nothing) Then 'This is the case where HC isnt set
+                If (configs.DriveVariables(d, Enums.DriveVariable.HC) Is Nothing) Then 'This is the case where HC isnt set
                     command = "HC=5" 'This is whatever the generic "default" is
                 Else
-                    command = "HC=" & configs.DriveVariables(d, 3).ToString
+                    command = "HC=" & configs.DriveVariables(d, Enums.DriveVariable.HC).ToString
                 End If
             End If
             comm.SendCommand(d, command, 100)
@@ -531,19 +531,19 @@ Public Class Controller
 
                 If flip180 Then
                     ' If the target limit already reads active, nothing moves.
-                    If comm.ReadIO(configs.DriveMinusLimit(1)) = 1 Then
+                    If comm.ReadIO(configs.DriveMinusLimit(Enums.Drive.F)) = 1 Then
                         Exit Sub
                     End If
                     ' Fast absolute move that stops 75000 counts short of the ±1025000 later given
                     ' to the switch point. The limit is armed only after the move is sent.
                     comm.SendCommand(Enums.Drive.F, "MA -950000", 100)
-                    comm.setupIO(configs.DriveMinusLimit(1), Enums.IOType.minus_limit, configs.DriveLimitActiveHigh(1), False)
+                    comm.setupIO(configs.DriveMinusLimit(Enums.Drive.F), Enums.IOType.minus_limit, configs.DriveLimitActiveHigh(Enums.Drive.F), False)
                 Else
-                    If comm.ReadIO(configs.DrivePlusLimit(1)) = 1 Then
+                    If comm.ReadIO(configs.DrivePlusLimit(Enums.Drive.F)) = 1 Then
                         Exit Sub
                     End If
                     comm.SendCommand(Enums.Drive.F, "MA 950000", 100)
-                    comm.setupIO(configs.DrivePlusLimit(1), Enums.IOType.plus_limit, configs.DriveLimitActiveHigh(1), False)
+                    comm.setupIO(configs.DrivePlusLimit(Enums.Drive.F), Enums.IOType.plus_limit, configs.DriveLimitActiveHigh(Enums.Drive.F), False)
                 End If
 
                 'Graceful stop for this.
@@ -562,12 +562,12 @@ Public Class Controller
                 ' Back off in 12000-count steps until the switch clears, so the slow approach
                 ' meets it from outside.
                 If flip180 Then
-                    While comm.ReadIO(configs.DriveMinusLimit(1)) = 1
+                    While comm.ReadIO(configs.DriveMinusLimit(Enums.Drive.F)) = 1
                         comm.SendCommand(Enums.Drive.F, "MR 12000", 100)
                         finishMove(Enums.Drive.F, -1)
                     End While
                 Else
-                    While comm.ReadIO(configs.DrivePlusLimit(1)) = 1
+                    While comm.ReadIO(configs.DrivePlusLimit(Enums.Drive.F)) = 1
                         comm.SendCommand(Enums.Drive.F, "MR -12000", 100)
                         finishMove(Enums.Drive.F, -1)
                     End While
@@ -583,7 +583,7 @@ Public Class Controller
 
                 finishMove(Enums.Drive.F, -1)
                 If flip180 Then
-                    comm.setupIO(configs.DriveMinusLimit(1), Enums.IOType.input, configs.DriveLimitActiveHigh(1), False)
+                    comm.setupIO(configs.DriveMinusLimit(Enums.Drive.F), Enums.IOType.input, configs.DriveLimitActiveHigh(Enums.Drive.F), False)
                     'combine everything into one string to make one entry
 
                     logs.log("Resetting F position: was " + comm.readStringVariable(Enums.Drive.F, "P"), "DEBUG", Enums.LogPriority.DEBUG)
@@ -592,7 +592,7 @@ Public Class Controller
                     comm.SendCommand(Enums.Drive.F, "P = -1025000", 100)
                     comm.SendCommand(Enums.Drive.F, "MR -2500", 100)
                 Else
-                    comm.setupIO(configs.DrivePlusLimit(1), Enums.IOType.input, configs.DriveLimitActiveHigh(1), False)
+                    comm.setupIO(configs.DrivePlusLimit(Enums.Drive.F), Enums.IOType.input, configs.DriveLimitActiveHigh(Enums.Drive.F), False)
                     'combine everything into one string to make one entry
 
                     logs.log("Resetting F position: was " + comm.readStringVariable(Enums.Drive.F, "P"), "DEBUG", Enums.LogPriority.DEBUG)
@@ -618,25 +618,24 @@ Public Class Controller
             comm.setupIO(configs.fUpVerify, Enums.IOType.input, False, False)
 
             ' The direction of both legs comes from this first reading.
-            Dim s_position As Integer = comm.ReadIO(configs.fUpVerify)
+            Dim fUpState As Integer = comm.ReadIO(configs.fUpVerify)
 
-            If s_position = 1 Then
+            If fUpState = 1 Then
 
                 comm.setupIO(configs.fUpVerify, Enums.IOType.plus_limit, True, False)
-                comm.SendCommand(Enums.Drive.F, "SL " & configs.DriveVariables(Enums.Drive.F, 2), 100)
+                comm.SendCommand(Enums.Drive.F, "SL " & configs.DriveVariables(Enums.Drive.F, Enums.DriveVariable.VM), 100)
             Else
 
                 comm.setupIO(configs.fUpVerify, Enums.IOType.minus_limit, False, False)
-                comm.SendCommand(Enums.Drive.F, "SL -" & configs.DriveVariables(Enums.Drive.F, 2), 100)
+                comm.SendCommand(Enums.Drive.F, "SL -" & configs.DriveVariables(Enums.Drive.F, Enums.DriveVariable.VM), 100)
 
             End If
-            Dim f_position As Integer = s_position
             If Not finishMove(Enums.Drive.F, -1, 7000) Then
                 comm.SendCommand(Enums.Drive.F, "SL 0", 100)
                 Throw New Exception("Drive F did not come up.")
             End If
 
-            If s_position = 1 Then
+            If fUpState = 1 Then
                 comm.setupIO(configs.fUpVerify, Enums.IOType.minus_limit, False, False)
                 comm.SendCommand(Enums.Drive.F, "SL -" & configs.fFastSlewSpeed.ToString, 100)
 

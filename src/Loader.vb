@@ -85,7 +85,6 @@ Public Class Loader
 
     Public Sub doMacroJoystick(ByVal flip180 As Boolean, ByVal status As ActionStatus)
 
-        Dim joystickEnable As Boolean = True
         Dim cancel, finished As Boolean
         SyncLock status
             status.Running = True
@@ -107,7 +106,7 @@ Public Class Loader
         cancel = status.checkForPauseOrCancellation
 
         If Not status.HadError And Not cancel Then
-            Dim sCenter1 As Integer
+            Dim sCenter As Integer
             Dim sPos As Enums.Position
             ' flip180 picks the S position, and sPos keeps it so the same position is used at the
             ' end.
@@ -136,10 +135,10 @@ Public Class Loader
             ' S limits are centred on the S position chosen above instead of on zero. Example:
             ' position 50000 and range 10000 give R7=40000 and R8=60000. Integer.Parse throws if
             ' the stored position is not a whole number.
-            sCenter1 = Integer.Parse(configs.DriveMovePositions(Enums.Drive.S, sPos))
+            sCenter = Integer.Parse(configs.DriveMovePositions(Enums.Drive.S, sPos))
             comm.SendCommand(Enums.Drive.S, "R9=0", 100)
-            comm.SendCommand(Enums.Drive.S, "R7=" + (sCenter1 - configs.SJoystickRange).ToString, 100)
-            comm.SendCommand(Enums.Drive.S, "R8=" + (sCenter1 + configs.SJoystickRange).ToString, 100)
+            comm.SendCommand(Enums.Drive.S, "R7=" + (sCenter - configs.SJoystickRange).ToString, 100)
+            comm.SendCommand(Enums.Drive.S, "R8=" + (sCenter + configs.SJoystickRange).ToString, 100)
 
             comm.SendCommand(Enums.Drive.S, "EX P1", 100)
 
@@ -158,7 +157,6 @@ Public Class Loader
                 End If
 
                 SyncLock status
-                    joystickEnable = status.Paused
                     cancel = status.Cancelled Or status.HadError
                 End SyncLock
 
@@ -295,11 +293,11 @@ Public Class Loader
                 End If
 
                 ctl.moveDrivetoOffset(Enums.Drive.E, configs.getWaferPutHeight(slot, cassette, configs.CurrentAltSettings(cassette), useInvertedPosition), False)
-                ' Vacuum is read twice, VacCheckDelays(0) ms apart, before giving up. On failure
-                ' vacuum is released, and E returns to the get height only if the cassette is
-                ' unchanged.
+                ' Vacuum is read twice, VacCheckDelays(End_effector) ms apart, before giving up. On
+                ' failure vacuum is released, and E returns to the get height only if the cassette
+                ' is unchanged.
                 If Not comm.ReadVacuum(Enums.Vac.End_effector) Then
-                    Threading.Thread.Sleep(configs.VacCheckDelays(0))
+                    Threading.Thread.Sleep(configs.VacCheckDelays(Enums.Vac.End_effector))
                     If Not comm.ReadVacuum(Enums.Vac.End_effector) Then
                         comm.SetVacuum(Enums.Vac.End_effector, False)
                         If configs.CurrentCassette = cassette Then
@@ -895,7 +893,7 @@ Public Class Loader
         ' VB array bounds are inclusive, so this holds 26 entries. Index 0 flags that some
         ' cross-slotted reading was seen, and indexes 1 to 25 are the cassette slots.
         Dim wafers(25) As Boolean
-        Dim WaferID As String = ""
+        Dim crossSlotted As String = ""
         For i = 0 To 25 Step 1
             wafers(i) = False
         Next
@@ -916,12 +914,10 @@ Public Class Loader
             Return Nothing
         End If
 
-        Dim timeout As Double
         Dim mapperOutput As String
         Dim mapperLines(), mapperLine As String
         If Not status.checkForPauseOrCancellation Then
 
-            timeout = Math.Abs(configs.MapperEndHeight(configs.CurrentCassette)(configs.altSettingsIndex) - configs.MapperStartHeight(configs.CurrentCassette)(configs.altSettingsIndex)) / configs.MapperSpeed(configs.CurrentCassette)(configs.altSettingsIndex) + 0.5
             mapperOutput = CStr(comm.RunMapperProgramLynx(d))
 
             mapperLines = mapperOutput.Split({ControlChars.Lf})
@@ -971,12 +967,12 @@ Public Class Loader
 
                             results += "Cross-slotted wafer detected around slot " + correctSlot.ToString + vbNewLine
                             logs.log("Cross-slotted wafer detected around slot " + correctSlot.ToString, "Loader", Enums.LogPriority.WARNING)
-                            ' WaferID gathers the slots into one line such as "Cross slotted:
-                            ' 4,7". A slot already in the list is not added again.
-                            If WaferID = "" Then
-                                WaferID = "Cross slotted: " + correctSlot.ToString
-                            ElseIf Not WaferID.Split(" "c, ","c).Contains(correctSlot.ToString) Then
-                                WaferID += "," + correctSlot.ToString
+                            ' crossSlotted gathers the slots into one line such as "Cross
+                            ' slotted: 4,7". A slot already in the list is not added again.
+                            If crossSlotted = "" Then
+                                crossSlotted = "Cross slotted: " + correctSlot.ToString
+                            ElseIf Not crossSlotted.Split(" "c, ","c).Contains(correctSlot.ToString) Then
+                                crossSlotted += "," + correctSlot.ToString
                             End If
 
                         End If
@@ -998,7 +994,7 @@ Public Class Loader
             Dim slot As Integer
 
             Dim speed As Double
-            Dim middleState As Double
+            Dim segmentTolerance As Double
             Dim waferSegment As ArrayList
             Dim waferRegions As ArrayList
 
@@ -1006,11 +1002,11 @@ Public Class Loader
             ' array returned to the caller comes from the first pass alone.
             speed = configs.MapperSpeed(configs.CurrentCassette)(configs.altSettingsIndex) / 60
             ' Readings are divided by the E drive speed. Neighbouring readings stay in one segment
-            ' while their scaled values differ by less than middleState. Example: MapperSpeed 600
-            ' gives speed 10; with an E speed of 50, middleState is 0.2. Readings 1000 and 1008
-            ' scale to 20 and 20.16, so they join one segment. A non-numeric E speed setting
+            ' while their scaled values differ by less than segmentTolerance. Example: MapperSpeed
+            ' 600 gives speed 10; with an E speed of 50, segmentTolerance is 0.2. Readings 1000 and
+            ' 1008 scale to 20 and 20.16, so they join one segment. A non-numeric E speed setting
             ' throws here, outside the Try blocks.
-            middleState = speed / Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.VM))
+            segmentTolerance = speed / Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.VM))
             waferRegions = New ArrayList
             waferSegment = New ArrayList
 
@@ -1024,7 +1020,7 @@ Public Class Loader
                         dev = Double.Parse(Value)
                         If waferSegment.Count < 1 Then
                             waferSegment.Add(dev / Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.VM)))
-                        ElseIf Math.Abs(waferSegment(waferSegment.Count - 1) - (dev / Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.VM)))) < middleState Then
+                        ElseIf Math.Abs(waferSegment(waferSegment.Count - 1) - (dev / Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.VM)))) < segmentTolerance Then
                             waferSegment.Add(dev / Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.VM)))
                         Else
                             waferRegions.Add(waferSegment)
@@ -1107,7 +1103,7 @@ Public Class Loader
         ' In VB a Nothing string compares equal to "", so the first test covers both. The
         ' cross-slot list becomes the message only when no other error text exists.
         If status.ErrorString = "" Or status.ErrorString Is Nothing Then
-            status.ErrorString = WaferID
+            status.ErrorString = crossSlotted
         End If
 
         Return wafers

@@ -66,7 +66,7 @@ Public Class Logger
     End Sub
 
     Public Sub flush()
-        Dim errorOccurred As Integer = 0
+        Dim failedAttempts As Integer = 0
         ' flushlock keeps two flushes from writing at the same time. locker is held only for the
         ' list swap, so callers of log are not blocked during file I/O.
         SyncLock flushlock
@@ -119,10 +119,10 @@ Public Class Logger
                     toFlush = Nothing
 
                 Catch ex As Exception
-                    errorOccurred += 1
+                    failedAttempts += 1
                     ' After 101 failed attempts the batch is dropped with a message box. The
                     ' swapped-out messages are not put back in the buffer.
-                    If errorOccurred > 100 Then
+                    If failedAttempts > 100 Then
                         MessageBox.Show("Error writing log file: " & ex.Message & vbNewLine & " --Some logs may have been discarded or written multiple times--")
                         Return
                     End If

@@ -105,7 +105,6 @@ Public Class SlotRecipe
     Public Sub New(ByVal name As String, ByVal flags As String)
         'WaferTop/BackStage,WaferTop/BackMAcro,MapperTopStage
         nameString = name
-        Dim setting As PerWaferSetting = PerWaferSetting.None
         ReDim perWaferSettings(25)
 
         Dim wafer As Integer = 0

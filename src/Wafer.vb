@@ -1,6 +1,5 @@
 Option Strict On
 
-Imports TorleLio.ActionStatus
 Imports TorleLio.Enums
 
 Public Class Wafer

@@ -1,4 +1,3 @@
-Imports TorleLio.Enums
 
 
 Namespace Enums
