@@ -26,7 +26,7 @@ Class AlternateSettingsConfig
         Dim desc As String
         desc = ""
         ' selectedCassette is treated as bit flags, so several sensors can be listed. For example,
-        ' Bar200mm plus Bar gives "200MM sensor, H-Bar sensor". A separator is added only when
+        ' S_8 plus HBAR gives "200MM sensor, H-Bar sensor". A separator is added only when
         ' desc already has text.
         If selectedCassette And Enums.CassetteSwitch.S_8 Then : desc &= "200MM sensor" : End If
         If selectedCassette And Enums.CassetteSwitch.S_6 Then : If desc <> "" Then : desc &= ", " : End If : desc &= "150MM sensor" : End If
@@ -42,8 +42,7 @@ Class AlternateSettingsConfig
         config2.numberSettings(selectedCassette) = helper.configs.numberSettings(selectedCassette)
         config2.currentAltSettings(selectedCassette) = helper.configs.currentAltSettings(selectedCassette)
         ' Sizes config2's per-index arrays for numberSettings before the loop below fills them.
-        ' The shown calls pass the selected index as the last argument when copying and 0 when
-        ' using defaults.
+        ' AddCopyButton_Click passes the selected index as copyFrom; the other calls pass 0.
         config2.setupNumberSettingValues(config2.numberSettings(selectedCassette), selectedCassette, 0)
         ' numberSettings is the highest index, not a count, so the loop is inclusive. For example,
         ' numberSettings = 2 copies indices 0, 1 and 2.
@@ -100,8 +99,6 @@ Class AlternateSettingsConfig
         changingSettings = False
     End Sub
 
-    Private Sub NumberAltSettingsNumbers_ValueChanged(sender As Object, e As EventArgs)
-    End Sub
     Private Sub AltSettingsList_SelectedIndexChanged(sender As Object, e As EventArgs) Handles AltSettingsList.SelectedIndexChanged
         If changingSettings Then Exit Sub
         ' When the list has no selection, SelectedIndex is -1, so the setting falls back to index
@@ -129,7 +126,7 @@ Class AlternateSettingsConfig
     ''' Receives the slot number and new state from the checkbox control's CheckedChanged event.
     ''' Only the currently selected configuration is changed.
     ''' </summary>
-    Private Sub ValidSlotNumbersCheckedListBox_ItemCheck(slot As Integer, state As Boolean) Handles ValidSlotNumberCheckBoxes.CheckedChanged
+    Private Sub ValidSlotNumberCheckBoxes_CheckedChanged(slot As Integer, state As Boolean) Handles ValidSlotNumberCheckBoxes.CheckedChanged
         If changingSettings Then Exit Sub
         If state Then
             config2.validSlotNumbers(selectedCassette, slot)(config2.currentAltSettings(selectedCassette)) = True

@@ -7,7 +7,6 @@
 Public Class ConfigHelper
 
     'This class stores the procedures etc that make up the form's backend functionality
-    'Everything in this file should be platform-independent to support 
 
     'Settings
     Public configs As Configuration
@@ -303,9 +302,8 @@ Public Class ConfigHelper
     ''' </summary>
     Public Sub runThreadedCommand(command As Enums.ThreadedCommand, slot As Integer, d As Enums.Drive, p As Enums.Position, someString As String)
         If FormLoaded Then
-            EnableControls(CInt(0))
-            Dim Cp As commandParams = New ConfigHelper.commandParams(command, slot, d, p, someString)
-            CommandQueue.Enqueue(Cp)
+            EnableControls(0)
+            CommandQueue.Enqueue(New commandParams(command, slot, d, p, someString))
         End If
     End Sub
 
@@ -394,7 +392,7 @@ Public Class ConfigHelper
         End While
         ' Controls are re-enabled only if this pass ran at least one command.
         If didSomeThing Then
-            EnableControls(CInt(1))
+            EnableControls(1)
         End If
     End Sub
 
@@ -422,10 +420,10 @@ Public Class ConfigHelper
     '   Subroutine to update a Drive's home position (obtained from a drive's corresponding textbox)
     Public Sub setDriveMovePosition(ByVal d As Enums.Drive, ByVal p As Enums.Position, ByVal Numbers As NumericUpDown)
         Try
-            ' The display value times the drive's column-5 scale factor gives stored counts, e.g.
+            ' The display value times the drive's MOTORPITCH scale factor gives stored counts, e.g.
             ' 2.5 × 4000 = 10000. Assigning the Double to Integer rounds to the nearest whole
             ' count. T is stored with the opposite sign, so 10000 is saved as -10000.
-            Dim Value As Integer = Double.Parse(configs.DriveVariables(d, 5)) * Convert.ToDouble(Numbers.Value)
+            Dim Value As Integer = Double.Parse(configs.DriveVariables(d, Enums.DriveVariable.MOTORPITCH)) * Convert.ToDouble(Numbers.Value)
             If d = Enums.Drive.T Then
                 Value = Value * -1  'THIS IS HARDCODED!
             End If
@@ -449,7 +447,7 @@ Public Class ConfigHelper
             If ctl.LastIssuedMoves(d) = p And Not d = Enums.Drive.F Then
                 If d = Enums.Drive.S Then
                     'We don't need to move the S drive if it's close already.  We can end up in an endless loop otherwise.
-                    If Math.Abs(delta) < Integer.Parse(configs.DriveVariables(Enums.Drive.S, 5)) Then
+                    If Math.Abs(delta) < Integer.Parse(configs.DriveVariables(Enums.Drive.S, Enums.DriveVariable.MOTORPITCH)) Then
                         ' S is sent a direct MA move only when the change is smaller than one
                         ' display unit of counts, that is, one times the S scale factor.
                         comm.SendCommand(Enums.Drive.S, "MA " & v, 100)
@@ -487,7 +485,7 @@ Public Class ConfigHelper
                 Value = Value * -1 'THIS IS HARDCODED!
             End If
 
-            Numbers.Value = Value / Double.Parse(configs.DriveVariables(d, 5))
+            Numbers.Value = Value / Double.Parse(configs.DriveVariables(d, Enums.DriveVariable.MOTORPITCH))
             Numbers.BackColor = Color.White
         Catch ex As Exception
             Numbers.BackColor = Color.Red
@@ -498,10 +496,10 @@ Public Class ConfigHelper
     '   Subroutine to change Wafer spacing if selected numbers if the user changes them
     Public Sub WaferSpacingNumbers_ValueChanged(ByVal WaferSpacingNumbers As NumericUpDown)
         Try
-            ' Elevator-related heights and speeds all use the scale factor in drive row 0, the
-            ' same one UpdateWaferHeight divides by, so values round-trip. Each value is stored
+            ' Elevator-related heights and speeds all use the E drive's scale factor, the same
+            ' one UpdateWaferHeight divides by, so values round-trip. Each value is stored
             ' for the current cassette and alt settings index only.
-            Dim Value As Integer = Double.Parse(configs.DriveVariables(0, 5)) * Convert.ToDouble(WaferSpacingNumbers.Value)
+            Dim Value As Integer = Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.MOTORPITCH)) * Convert.ToDouble(WaferSpacingNumbers.Value)
             configs.ElevatorWaferSpacing(configs.CurrentCassette)(configs.altSettingsIndex) = Value
             UpdateWaferHeight()
             WaferSpacingNumbers.BackColor = Color.White
@@ -513,7 +511,7 @@ Public Class ConfigHelper
     '   Subroutine to change Elevator stroke if selected numbers if the user changes them
     Public Sub StrokeNumbers_ValueChanged(ByVal StrokeNumbers As NumericUpDown)
         Try
-            Dim Value As Integer = Double.Parse(configs.DriveVariables(0, 5)) * Convert.ToDouble(StrokeNumbers.Value)
+            Dim Value As Integer = Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.MOTORPITCH)) * Convert.ToDouble(StrokeNumbers.Value)
             configs.ElevatorStroke(configs.CurrentCassette)(configs.altSettingsIndex) = Value
             UpdateWaferHeight()
             StrokeNumbers.BackColor = Color.White
@@ -525,7 +523,7 @@ Public Class ConfigHelper
     '   Subroutine to change the Wafer 1st Z-axis offset if the user changes them
     Public Sub Wafer1ZNumbers_ValueChanged(ByVal Wafer1ZNumbers As NumericUpDown)
         Try
-            Dim Value As Integer = Double.Parse(configs.DriveVariables(0, 5)) * Convert.ToDouble(Wafer1ZNumbers.Value)
+            Dim Value As Integer = Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.MOTORPITCH)) * Convert.ToDouble(Wafer1ZNumbers.Value)
             configs.ElevatorFirstWafer(configs.CurrentCassette)(configs.altSettingsIndex) = Value
             UpdateWaferHeight()
             Wafer1ZNumbers.BackColor = Color.White
@@ -537,7 +535,7 @@ Public Class ConfigHelper
     '   Subroutine to change Elevator stroke if selected numbers if the user changes them
     Public Sub InvertedStrokeNumbers_ValueChanged(ByVal InvertedStrokeNumbers As NumericUpDown)
         Try
-            Dim Value As Integer = Double.Parse(configs.DriveVariables(0, 5)) * Convert.ToDouble(InvertedStrokeNumbers.Value)
+            Dim Value As Integer = Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.MOTORPITCH)) * Convert.ToDouble(InvertedStrokeNumbers.Value)
             configs.ElevatorInvertedStroke(configs.CurrentCassette)(configs.altSettingsIndex) = Value
             UpdateWaferHeight()
             InvertedStrokeNumbers.BackColor = Color.White
@@ -549,7 +547,7 @@ Public Class ConfigHelper
     '   Subroutine to change the Wafer 1st Z-axis offset if the user changes them
     Public Sub InvertedWafer1ZNumbers_ValueChanged(ByVal InvertedWafer1ZNumbers As NumericUpDown)
         Try
-            Dim Value As Integer = Double.Parse(configs.DriveVariables(0, 5)) * Convert.ToDouble(InvertedWafer1ZNumbers.Value)
+            Dim Value As Integer = Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.MOTORPITCH)) * Convert.ToDouble(InvertedWafer1ZNumbers.Value)
             configs.ElevatorInvertedFirstWafer(configs.CurrentCassette)(configs.altSettingsIndex) = Value
             UpdateWaferHeight()
             InvertedWafer1ZNumbers.BackColor = Color.White
@@ -562,9 +560,9 @@ Public Class ConfigHelper
     '   Subroutine to change the R Drive starting position if the user changes them
     Public Sub InterpolateStartRNumbers_ValueChanged(ByVal InterpolateStartRNumbers As NumericUpDown)
         Try
-            ' Both R interpolation limits use the row 2 factor, and both T limits use the row 4
-            ' factor.
-            Dim Value As Integer = Double.Parse(configs.DriveVariables(2, 5)) * Convert.ToDouble(InterpolateStartRNumbers.Value)
+            ' Both R interpolation limits use the R drive's factor, and both T limits use the T
+            ' drive's factor.
+            Dim Value As Integer = Double.Parse(configs.DriveVariables(Enums.Drive.R, Enums.DriveVariable.MOTORPITCH)) * Convert.ToDouble(InterpolateStartRNumbers.Value)
             configs.InterpolateRStart(configs.CurrentCassette)(configs.altSettingsIndex) = Value
             InterpolateStartRNumbers.BackColor = Color.White
         Catch ex As Exception
@@ -575,7 +573,7 @@ Public Class ConfigHelper
     '   Subroutine to change the T Drive starting position if the user changes them
     Public Sub InterpolateStartTNumbers_ValueChanged(ByVal InterpolateStartTNumbers As NumericUpDown)
         Try
-            Dim Value As Integer = Double.Parse(configs.DriveVariables(4, 5)) * Convert.ToDouble(InterpolateStartTNumbers.Value)
+            Dim Value As Integer = Double.Parse(configs.DriveVariables(Enums.Drive.T, Enums.DriveVariable.MOTORPITCH)) * Convert.ToDouble(InterpolateStartTNumbers.Value)
             configs.InterpolateTStart(configs.CurrentCassette)(configs.altSettingsIndex) = Value
             InterpolateStartTNumbers.BackColor = Color.White
         Catch ex As Exception
@@ -586,7 +584,7 @@ Public Class ConfigHelper
     '   Subroutine to change the R Drive ending position if the user changes them
     Public Sub InterpolateEndRNumbers_ValueChanged(ByVal InterpolateEndRNumbers As NumericUpDown)
         Try
-            Dim Value As Integer = Double.Parse(configs.DriveVariables(2, 5)) * Convert.ToDouble(InterpolateEndRNumbers.Value)
+            Dim Value As Integer = Double.Parse(configs.DriveVariables(Enums.Drive.R, Enums.DriveVariable.MOTORPITCH)) * Convert.ToDouble(InterpolateEndRNumbers.Value)
             configs.InterpolateREnd(configs.CurrentCassette)(configs.altSettingsIndex) = Value
             InterpolateEndRNumbers.BackColor = Color.White
         Catch ex As Exception
@@ -597,7 +595,7 @@ Public Class ConfigHelper
     '   Subroutine to change the T Drive ending position if the user changes them
     Public Sub InterpolateEndTNumbers_ValueChanged(ByVal InterpolateEndTNumbers As NumericUpDown)
         Try
-            Dim Value As Integer = Double.Parse(configs.DriveVariables(4, 5)) * Convert.ToDouble(InterpolateEndTNumbers.Value)
+            Dim Value As Integer = Double.Parse(configs.DriveVariables(Enums.Drive.T, Enums.DriveVariable.MOTORPITCH)) * Convert.ToDouble(InterpolateEndTNumbers.Value)
             configs.InterpolateTEnd(configs.CurrentCassette)(configs.altSettingsIndex) = Value
             InterpolateEndTNumbers.BackColor = Color.White
         Catch ex As Exception
@@ -630,7 +628,7 @@ Public Class ConfigHelper
     Public Sub InterpolateEnableCheckBox_CheckedChanged(ByVal InterpolateEnableCheckBox As CheckBox)
         ' Writes and refreshes only on a real change, so a refresh that sets the checkbox to the
         ' stored value does nothing instead of calling UpdateSettings again.
-        If CInt(configs.CurrentCassette) > -1 Then
+        If configs.CurrentCassette > -1 Then
             If Not configs.InterpolateEnable(configs.CurrentCassette)(configs.altSettingsIndex) = InterpolateEnableCheckBox.Checked Then
                 configs.InterpolateEnable(configs.CurrentCassette)(configs.altSettingsIndex) = InterpolateEnableCheckBox.Checked
                 UpdateSettings()
@@ -659,10 +657,9 @@ Public Class ConfigHelper
     '   Subroutine to change the Delays for the End Effector Vacuum Sensor if the user modifies them
     Public Sub EndEffectorVacuumDelayTextBox_TextChanged(ByVal EndEffectorVacuumDelayTextBox As TextBox)
         Try
-            ' This is the delay in milliseconds that updateVacuumStateLabelzz sleeps before
-            ' reading. VacCheckDelays is indexed by the Vac value, so the indices 0 and 1 used
-            ' here must match the Vac enum values.
-            configs.VacCheckDelays(0) = Integer.Parse(EndEffectorVacuumDelayTextBox.Text)
+            ' This is the delay in milliseconds that updateVacuumStateLabelAfterDelay sleeps
+            ' before reading.
+            configs.VacCheckDelays(Enums.Vac.End_effector) = Integer.Parse(EndEffectorVacuumDelayTextBox.Text)
             EndEffectorVacuumDelayTextBox.BackColor = Color.White
         Catch ex As Exception
             EndEffectorVacuumDelayTextBox.BackColor = Color.Red
@@ -672,7 +669,7 @@ Public Class ConfigHelper
     '   Subroutine to change the Delays for the Stage Vacuum Sensor if the user modifies them
     Public Sub StageVacuumDelayTextBox_TextChanged(ByVal StageVacuumDelayTextBox As TextBox)
         Try
-            configs.VacCheckDelays(1) = Integer.Parse(StageVacuumDelayTextBox.Text)
+            configs.VacCheckDelays(Enums.Vac.Stage) = Integer.Parse(StageVacuumDelayTextBox.Text)
             StageVacuumDelayTextBox.BackColor = Color.White
         Catch ex As Exception
             StageVacuumDelayTextBox.BackColor = Color.Red
@@ -691,7 +688,7 @@ Public Class ConfigHelper
         EnableControls(1)
     End Sub
 
-    Public Sub RobotPortTextBox_TextChanged(ByVal RobotPortComboBox As ComboBox)
+    Public Sub RobotPortComboBox_SelectedIndexChanged(ByVal RobotPortComboBox As ComboBox)
         configs.comport = RobotPortComboBox.SelectedItem
     End Sub
 
@@ -706,7 +703,7 @@ Public Class ConfigHelper
         End If
         ' Converts counts back to display units, rounded to 4 places, e.g. 12345 counts with a
         ' factor of 1000 shows 12.345.
-        RaiseEvent UpdateDisplayedWaferHeight((Math.Round(Height / CDbl(configs.DriveVariables(0, 5)), 4)).ToString)
+        RaiseEvent UpdateDisplayedWaferHeight((Math.Round(Height / CDbl(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.MOTORPITCH)), 4)).ToString)
     End Sub
 
     'A subroutine that toggles the status of a one of the Stage's vacuum solenoids.
@@ -749,7 +746,7 @@ Public Class ConfigHelper
     '   Subroutine to change the Start Height of Wafer Mapper if the user changes them
     Public Sub MapperStartNumbers_ValueChanged(ByVal MapperStartNumbers As NumericUpDown)
         Try
-            Dim Value As Integer = Double.Parse(configs.DriveVariables(0, 5)) * Convert.ToDouble(MapperStartNumbers.Value)
+            Dim Value As Integer = Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.MOTORPITCH)) * Convert.ToDouble(MapperStartNumbers.Value)
             configs.MapperStartHeight(configs.CurrentCassette)(configs.altSettingsIndex) = Value
             MapperStartNumbers.BackColor = Color.White
         Catch ex As Exception
@@ -760,7 +757,7 @@ Public Class ConfigHelper
     '   Subroutine to change the End Height of Wafer Mapper if the user changes them
     Public Sub MapperEndNumbers_ValueChanged(ByVal MapperEndNumbers As NumericUpDown)
         Try
-            Dim Value As Integer = Double.Parse(configs.DriveVariables(0, 5)) * Convert.ToDouble(MapperEndNumbers.Value)
+            Dim Value As Integer = Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.MOTORPITCH)) * Convert.ToDouble(MapperEndNumbers.Value)
             configs.MapperEndHeight(configs.CurrentCassette)(configs.altSettingsIndex) = Value
             MapperEndNumbers.BackColor = Color.White
         Catch ex As Exception
@@ -772,7 +769,7 @@ Public Class ConfigHelper
     Public Sub MapperFirstWaferNumbers_ValueChanged(ByVal MapperFirstWaferNumbers As NumericUpDown)
 
         Try
-            Dim Value As Integer = Double.Parse(configs.DriveVariables(0, 5)) * Convert.ToDouble(MapperFirstWaferNumbers.Value)
+            Dim Value As Integer = Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.MOTORPITCH)) * Convert.ToDouble(MapperFirstWaferNumbers.Value)
             configs.MapperFirstWafer(configs.CurrentCassette)(configs.altSettingsIndex) = Value
             MapperFirstWaferNumbers.BackColor = Color.White
         Catch ex As Exception
@@ -783,7 +780,7 @@ Public Class ConfigHelper
     '   Subroutine to change the Wafer Slot Error Margin if the user changes it
     Public Sub MapperMarginNumbers_ValueChanged(ByVal MapperMarginNumbers As NumericUpDown)
         Try
-            Dim Value As Integer = Double.Parse(configs.DriveVariables(0, 5)) * Convert.ToDouble(MapperMarginNumbers.Value)
+            Dim Value As Integer = Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.MOTORPITCH)) * Convert.ToDouble(MapperMarginNumbers.Value)
             configs.MapperErrorMargin(configs.CurrentCassette)(configs.altSettingsIndex) = Value
             MapperMarginNumbers.BackColor = Color.White
         Catch ex As Exception
@@ -794,7 +791,7 @@ Public Class ConfigHelper
     '   Subroutine to change the Mapper speed if the user changes it
     Public Sub MapperSpeedNumbers_ValueChanged(ByVal MapperSpeedNumbers As NumericUpDown)
         Try
-            Dim Value As Integer = Double.Parse(configs.DriveVariables(0, 5)) * Convert.ToDouble(MapperSpeedNumbers.Value)
+            Dim Value As Integer = Double.Parse(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.MOTORPITCH)) * Convert.ToDouble(MapperSpeedNumbers.Value)
             configs.MapperSpeed(configs.CurrentCassette)(configs.altSettingsIndex) = Value
             MapperSpeedNumbers.BackColor = Color.White
         Catch ex As Exception
@@ -869,10 +866,9 @@ Public Class ConfigHelper
         ' Elevator controls stay disabled while slewing. Only ElevatorStopButton_Click re-enables
         ' them.
         ToggleEleControls(False)
-        Dim E As Enums.Drive = Enums.Drive.E
         Try
 
-            ctl.SlewDrive(E, Integer.Parse(configs.ElevatorTestSlewSpeed))
+            ctl.SlewDrive(Enums.Drive.E, Integer.Parse(configs.ElevatorTestSlewSpeed))
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -960,10 +956,9 @@ Public Class ConfigHelper
     Public Sub ElevatorStopButton_Click()
         ' Elevator controls are re-enabled even if the stop fails.
         ToggleEleControls(False)
-        Dim e As Enums.Drive = Enums.Drive.E
         Try
 
-            ctl.StopDrive(e)
+            ctl.StopDrive(Enums.Drive.E)
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -974,11 +969,10 @@ Public Class ConfigHelper
     '   Slews Elevator down
     Public Sub ElevatorDownButton_Click()
         ToggleEleControls(False)
-        Dim e As Enums.Drive = Enums.Drive.E
         Try
 
             ' The downward speed is the stored speed text with "-" prefixed.
-            ctl.SlewDrive(e, "-" & configs.ElevatorTestSlewSpeed)
+            ctl.SlewDrive(Enums.Drive.E, "-" & configs.ElevatorTestSlewSpeed)
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -1002,8 +996,8 @@ Public Class ConfigHelper
         ' Starts one short-lived thread per valve whose IO drive is connected, so each valve's
         ' delay runs independently and the caller is not blocked.
         For Each Vlve As Enums.Vac In [Enum].GetValues(GetType(Enums.Vac))
-            If configs.ValidDriveNames.Contains(configs.IODrive(configs.VacInputs(Vlve))) Then
-                Dim tThread As New Threading.Thread(AddressOf updateVacuumStateLabelzz)
+            If configs.ValidDriveNames.Contains(Configuration.IODrive(configs.VacInputs(Vlve))) Then
+                Dim tThread As New Threading.Thread(AddressOf updateVacuumStateLabelAfterDelay)
                 tThread.Start(Vlve)
             End If
         Next
@@ -1011,7 +1005,7 @@ Public Class ConfigHelper
     End Sub
 
     'Visual representation of the Stage vacuum solenoid status. Green light means LynxIO reports an output of open.
-    Public Sub updateVacuumStateLabelzz(ByVal valve As Enums.Vac)
+    Public Sub updateVacuumStateLabelAfterDelay(ByVal valve As Enums.Vac)
         Try
             ' Reads only after the valve's configured delay in milliseconds. The event is raised
             ' on this worker thread.
@@ -1047,9 +1041,9 @@ Public Class ConfigHelper
 
     Public Sub TSlewSpeedTextBox_TextChanged(ByVal TSlewSpeedTextBox As TextBox)
         Try
-            ' T uses the row 4 factor, and both F speeds use the row 1 factor. Results are stored
-            ' unrounded as Double.
-            configs.tSlewSpeed = Double.Parse(TSlewSpeedTextBox.Text) * Double.Parse(configs.DriveVariables(4, 5))
+            ' T uses the T drive's factor, and both F speeds use the F drive's factor. Results
+            ' are stored unrounded as Double.
+            configs.tSlewSpeed = Double.Parse(TSlewSpeedTextBox.Text) * Double.Parse(configs.DriveVariables(Enums.Drive.T, Enums.DriveVariable.MOTORPITCH))
             TSlewSpeedTextBox.BackColor = Color.White
         Catch ex As Exception
             TSlewSpeedTextBox.BackColor = Color.Red
@@ -1058,7 +1052,7 @@ Public Class ConfigHelper
 
     Public Sub FSlowSlewSpeedTextBox_TextChanged(ByVal FSlowSlewSpeedTextBox As TextBox)
         Try
-            configs.fSlowSlewSpeed = Double.Parse(FSlowSlewSpeedTextBox.Text) * Double.Parse(configs.DriveVariables(1, 5))
+            configs.fSlowSlewSpeed = Double.Parse(FSlowSlewSpeedTextBox.Text) * Double.Parse(configs.DriveVariables(Enums.Drive.F, Enums.DriveVariable.MOTORPITCH))
             FSlowSlewSpeedTextBox.BackColor = Color.White
         Catch ex As Exception
             FSlowSlewSpeedTextBox.BackColor = Color.Red
@@ -1066,7 +1060,7 @@ Public Class ConfigHelper
     End Sub
     Public Sub FFastSlewSpeedTextBox_TextChanged(ByVal FFastSlewSpeedTextBox As TextBox)
         Try
-            configs.fFastSlewSpeed = Double.Parse(FFastSlewSpeedTextBox.Text) * Double.Parse(configs.DriveVariables(1, 5))
+            configs.fFastSlewSpeed = Double.Parse(FFastSlewSpeedTextBox.Text) * Double.Parse(configs.DriveVariables(Enums.Drive.F, Enums.DriveVariable.MOTORPITCH))
             FFastSlewSpeedTextBox.BackColor = Color.White
         Catch ex As Exception
             FFastSlewSpeedTextBox.BackColor = Color.Red
@@ -1111,7 +1105,7 @@ Public Class ConfigHelper
         End If
         For Each Io As Enums.IOLocation In [Enum].GetValues(GetType(Enums.IOLocation))
             If Not Io = Enums.IOLocation.UNKNOWN Then
-                If configs.ValidDriveNames.Contains(configs.IODrive(Io)) Then
+                If configs.ValidDriveNames.Contains(Configuration.IODrive(Io)) Then
                     theBox.Items.Add(Io.ToString)
                 End If
             Else
@@ -1124,7 +1118,7 @@ Public Class ConfigHelper
     Public Sub CassetteSwitchIOComboBox_SelectedIndexChanged(ByVal CassetteSwitchIOComboBox As ComboBox)
         ' These handlers have no Try. An empty selection, or a name that is not an IOLocation,
         ' makes Enum.Parse throw to the caller.
-        configs.CassetteSwitchIO(1) = [Enum].Parse(GetType(Enums.IOLocation), CassetteSwitchIOComboBox.SelectedItem)
+        configs.CassetteSwitchIO(Enums.CassetteSwitch.HBAR) = [Enum].Parse(GetType(Enums.IOLocation), CassetteSwitchIOComboBox.SelectedItem)
     End Sub
     Public Sub WaferSize3IOComboBox_SelectedIndexChanged(ByVal WaferSize3IOComboBox As ComboBox)
         configs.CassetteSwitchIO(Enums.CassetteSwitch.S_3) = [Enum].Parse(GetType(Enums.IOLocation), WaferSize3IOComboBox.SelectedItem)
@@ -1268,7 +1262,7 @@ Public Class ConfigHelper
             Dim Value As Double = Double.Parse(ElevatorTestSlewSpeedTextBox.Text)
             ' Stored as whole counts in text, e.g. 1.5 × 2000 gives "3000". CInt rounds halves to
             ' even.
-            configs.ElevatorTestSlewSpeed = CInt(Value * CDbl(configs.DriveVariables(0, 5))).ToString
+            configs.ElevatorTestSlewSpeed = CInt(Value * CDbl(configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.MOTORPITCH))).ToString
             ElevatorTestSlewSpeedTextBox.BackColor = Color.White
         Catch ex As Exception
             ElevatorTestSlewSpeedTextBox.BackColor = Color.Red
@@ -1293,13 +1287,13 @@ Public Class ConfigHelper
         End If
     End Sub
 
-    Public Sub BackPutPositionRadioButton_CheckedChanged(ByVal PutPositionRadioButton As RadioButton)
+    Public Sub PutPositionRadioButton_CheckedChanged(ByVal PutPositionRadioButton As RadioButton)
         ' Both radio handlers write the same flag, so either event alone leaves it correct.
         CurrentlyUsingGetPosition = Not PutPositionRadioButton.Checked
         UpdateWaferHeight()
     End Sub
 
-    Public Sub BackGetPositionRadioButton_CheckedChanged(ByVal GetPositionRadioButton As RadioButton)
+    Public Sub GetPositionRadioButton_CheckedChanged(ByVal GetPositionRadioButton As RadioButton)
         CurrentlyUsingGetPosition = GetPositionRadioButton.Checked
         UpdateWaferHeight()
     End Sub
@@ -1366,7 +1360,7 @@ Public Class ConfigHelper
         Dim io As Enums.IOLocation = Enums.IOLocation.UNKNOWN
         Dim sval As String = "0"
         Dim name As String = ""
-        Dim prefix As String = ""
+        Dim errorString As String = ""
         Dim hardstop As Boolean = False
 
         ' Moves the selected interlock to the chosen position and keeps its IO and settings. Any
@@ -1379,7 +1373,7 @@ Public Class ConfigHelper
                         sval = configs.PositionInterlockIOs(pos, ioloc)
                         name = configs.PositionInterlockDescriptions(pos, ioloc)
                         hardstop = configs.PositionInterlockHardStops(pos, ioloc)
-                        prefix = configs.PositionInterlockErrorStrings(pos, ioloc)
+                        errorString = configs.PositionInterlockErrorStrings(pos, ioloc)
                         io = ioloc
                         configs.PositionInterlockIOs(pos, ioloc) = Nothing
                         ct = -1
@@ -1395,7 +1389,7 @@ Public Class ConfigHelper
         Dim newPos As Enums.Position = [Enum].Parse(GetType(Enums.Position), InterlockPositionComboBox.SelectedItem)
         configs.PositionInterlockIOs(newPos, io) = sval
         configs.PositionInterlockDescriptions(newPos, io) = name
-        configs.PositionInterlockErrorStrings(newPos, io) = prefix
+        configs.PositionInterlockErrorStrings(newPos, io) = errorString
         configs.PositionInterlockHardStops(newPos, io) = hardstop
         ' After the move the entry's place in scan order can change, so selectedIndex may refer to
         ' another interlock.
@@ -1407,11 +1401,10 @@ Public Class ConfigHelper
             Exit Sub 'No selection changed
         End If
         Dim ct As Integer = 0
-        Dim io As Enums.Position = Enums.Position.HOME
-        Dim ios As Enums.IOLocation = Enums.IOLocation.UNKNOWN
+        Dim foundPos As Enums.Position = Enums.Position.HOME
         Dim sval As String = "0"
         Dim name As String = ""
-        Dim prefix As String = ""
+        Dim errorString As String = ""
         Dim hardstop As Boolean = False
         ' Moves the selected interlock to the chosen IO and keeps its position and settings,
         ' overwriting any interlock already at that pair.
@@ -1420,10 +1413,9 @@ Public Class ConfigHelper
                 If Not configs.PositionInterlockIOs(pos, ioloc) Is Nothing Then
                     If ct = selectedIndex Then
                         sval = configs.PositionInterlockIOs(pos, ioloc)
-                        io = pos
-                        ios = ioloc
+                        foundPos = pos
                         name = configs.PositionInterlockDescriptions(pos, ioloc)
-                        prefix = configs.PositionInterlockErrorStrings(pos, ioloc)
+                        errorString = configs.PositionInterlockErrorStrings(pos, ioloc)
                         hardstop = configs.PositionInterlockHardStops(pos, ioloc)
                         configs.PositionInterlockIOs(pos, ioloc) = Nothing
                         ct = -1
@@ -1437,10 +1429,10 @@ Public Class ConfigHelper
             End If
         Next
         Dim newIO As Enums.IOLocation = [Enum].Parse(GetType(Enums.IOLocation), InterlockIOComboBox.SelectedItem)
-        configs.PositionInterlockIOs(io, newIO) = sval
-        configs.PositionInterlockDescriptions(io, newIO) = name
-        configs.PositionInterlockHardStops(io, newIO) = hardstop
-        configs.PositionInterlockErrorStrings(io, newIO) = prefix
+        configs.PositionInterlockIOs(foundPos, newIO) = sval
+        configs.PositionInterlockDescriptions(foundPos, newIO) = name
+        configs.PositionInterlockHardStops(foundPos, newIO) = hardstop
+        configs.PositionInterlockErrorStrings(foundPos, newIO) = errorString
         updatePositionInterlockDescriptionStrings(selectedIndex, checkIOValues)
     End Sub
 
@@ -1449,8 +1441,6 @@ Public Class ConfigHelper
             Exit Sub 'No selection changed
         End If
         Dim ct As Integer = 0
-        Dim io As Enums.Position = Enums.Position.HOME
-        Dim ios As Enums.IOLocation = Enums.IOLocation.UNKNOWN
         For Each pos As Enums.Position In [Enum].GetValues(GetType(Enums.Position))
             For Each ioloc As Enums.IOLocation In [Enum].GetValues(GetType(Enums.IOLocation))
                 If Not configs.PositionInterlockIOs(pos, ioloc) Is Nothing Then
@@ -1462,8 +1452,6 @@ Public Class ConfigHelper
                         Else
                             configs.PositionInterlockIOs(pos, ioloc) = "0"
                         End If
-                        io = pos
-                        ios = ioloc
                         ct = -1
                         Exit For
                     End If
@@ -1485,15 +1473,11 @@ Public Class ConfigHelper
             Exit Sub 'No selection changed
         End If
         Dim ct As Integer = 0
-        Dim io As Enums.Position = Enums.Position.HOME
-        Dim ios As Enums.IOLocation = Enums.IOLocation.UNKNOWN
         For Each pos As Enums.Position In [Enum].GetValues(GetType(Enums.Position))
             For Each ioloc As Enums.IOLocation In [Enum].GetValues(GetType(Enums.IOLocation))
                 If Not configs.PositionInterlockIOs(pos, ioloc) Is Nothing Then
                     If ct = selectedIndex Then
                         configs.PositionInterlockDescriptions(pos, ioloc) = description
-                        io = pos
-                        ios = ioloc
                         ct = -1
                         Exit For
                     End If
@@ -1513,15 +1497,11 @@ Public Class ConfigHelper
         End If
         ' No list refresh is needed here, because the displayed list shows only descriptions.
         Dim ct As Integer = 0
-        Dim io As Enums.Position = Enums.Position.HOME
-        Dim ios As Enums.IOLocation = Enums.IOLocation.UNKNOWN
         For Each pos As Enums.Position In [Enum].GetValues(GetType(Enums.Position))
             For Each ioloc As Enums.IOLocation In [Enum].GetValues(GetType(Enums.IOLocation))
                 If Not configs.PositionInterlockIOs(pos, ioloc) Is Nothing Then
                     If ct = selectedIndex Then
                         configs.PositionInterlockErrorStrings(pos, ioloc) = errorString
-                        io = pos
-                        ios = ioloc
                         ct = -1
                         Exit For
                     End If
@@ -1540,15 +1520,11 @@ Public Class ConfigHelper
             Exit Sub 'No selection changed
         End If
         Dim ct As Integer = 0
-        Dim io As Enums.Position = Enums.Position.HOME
-        Dim ios As Enums.IOLocation = Enums.IOLocation.UNKNOWN
         For Each pos As Enums.Position In [Enum].GetValues(GetType(Enums.Position))
             For Each ioloc As Enums.IOLocation In [Enum].GetValues(GetType(Enums.IOLocation))
                 If Not configs.PositionInterlockIOs(pos, ioloc) Is Nothing Then
                     If ct = selectedIndex Then
                         configs.PositionInterlockHardStops(pos, ioloc) = InterlockHardStopEnabledCheckBox.Checked
-                        io = pos
-                        ios = ioloc
                         ct = -1
                         Exit For
                     End If
@@ -1595,8 +1571,8 @@ Public Class ConfigHelper
         If selectedIndex < 0 Then
             Exit Sub 'No selection changed
         End If
-        Dim io As Enums.Position = Enums.Position.HOME
-        Dim ios As Enums.IOLocation = Enums.IOLocation.UNKNOWN
+        Dim foundPos As Enums.Position = Enums.Position.HOME
+        Dim foundIO As Enums.IOLocation = Enums.IOLocation.UNKNOWN
         Dim checked As Boolean = False
         Dim hardStopEnabled As Boolean = False
         Dim ct As Integer = 0
@@ -1604,8 +1580,8 @@ Public Class ConfigHelper
             For Each ioloc As Enums.IOLocation In [Enum].GetValues(GetType(Enums.IOLocation))
                 If Not configs.PositionInterlockIOs(pos, ioloc) Is Nothing Then
                     If ct = selectedIndex Then
-                        io = pos
-                        ios = ioloc
+                        foundPos = pos
+                        foundIO = ioloc
                         hardStopEnabled = configs.PositionInterlockHardStops(pos, ioloc)
                         If configs.PositionInterlockIOs(pos, ioloc) = "0" Then
                             checked = False
@@ -1622,7 +1598,7 @@ Public Class ConfigHelper
                 Exit For
             End If
         Next
-        RaiseEvent updateSelectedInterlock(io, ios, checked, configs.PositionInterlockDescriptions(io, ios), configs.PositionInterlockErrorStrings(io, ios), hardStopEnabled)
+        RaiseEvent updateSelectedInterlock(foundPos, foundIO, checked, configs.PositionInterlockDescriptions(foundPos, foundIO), configs.PositionInterlockErrorStrings(foundPos, foundIO), hardStopEnabled)
     End Sub
 
     '   Shows the alternate settings configuration pop up window.

@@ -2,7 +2,7 @@ Imports TorleLio.Enums
 
 Public Class PositionReadout
 
-    Private frequency As Integer
+    Private updateInterval As Integer
     Private doCheck As Boolean
     Private checkRunning As Boolean
     Private checkLock As New Object
@@ -46,7 +46,7 @@ Public Class PositionReadout
         Try
             ' Text that does not parse, or a negative number, keeps the previous interval.
             Dim interval As Integer = Integer.Parse(UpdateFrequencyTextBox.Text)
-            If interval >= 0 Then frequency = interval
+            If interval >= 0 Then updateInterval = interval
         Catch ex As Exception
 
         End Try
@@ -65,7 +65,7 @@ Public Class PositionReadout
             HideButton.Invoke(New Action(AddressOf getPositions))
             ' Setting the designer text of "200" also runs the TextChanged handler, so the
             ' interval starts at 200 ms.
-            Threading.Thread.Sleep(frequency)
+            Threading.Thread.Sleep(updateInterval)
         Loop
     End Sub
 

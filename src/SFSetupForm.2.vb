@@ -217,13 +217,10 @@ Partial Public Class SFSetupForm
     ''' </summary>
     Public Sub EnableControls(ByVal flag As Integer, ByVal tpos As Enums.Position, ByVal rpos As Enums.Position, ByVal FlipUp As Boolean)
         Dim enableMotion As Boolean
-        Dim disableMotion As Boolean
         If flag = 0 Then
             enableMotion = False
-            disableMotion = True
         Else
             enableMotion = True
-            disableMotion = False
         End If
 
         ' With T away from HOME, only buttons for the current R position are offered. The cycle
@@ -252,9 +249,6 @@ Partial Public Class SFSetupForm
                 MoveMacroFlipDown180Button.Enabled = enableMotion
                 MoveMacroFlipUpButton.Enabled = enableMotion
 
-                MacroZDownButton.Enabled = enableMotion
-                MacroZUpButton.Enabled = enableMotion
-
                 MacroSpinDownButton.Enabled = enableMotion
                 MacroSpinUpButton.Enabled = enableMotion
             ElseIf rpos = Enums.Position.CASSETTE Or rpos = Enums.Position.HOME Then
@@ -279,9 +273,6 @@ Partial Public Class SFSetupForm
                 MoveMacroFlipDownButton.Enabled = enableMotion
                 MoveMacroFlipDown180Button.Enabled = enableMotion
                 MoveMacroFlipUpButton.Enabled = enableMotion
-
-                MacroZDownButton.Enabled = enableMotion
-                MacroZUpButton.Enabled = enableMotion
 
                 MacroSpinDownButton.Enabled = enableMotion
                 MacroSpinUpButton.Enabled = enableMotion
@@ -308,9 +299,6 @@ Partial Public Class SFSetupForm
                 MoveMacroFlipDown180Button.Enabled = False
                 MoveMacroFlipUpButton.Enabled = False
 
-
-                MacroZDownButton.Enabled = False
-                MacroZUpButton.Enabled = False
 
                 MacroSpinDownButton.Enabled = False
                 MacroSpinUpButton.Enabled = False
@@ -421,9 +409,6 @@ Partial Public Class SFSetupForm
             RotateStageButton.Enabled = enableMotion
             RotateMacroButton.Enabled = enableMotion
             RotateElevatorButton.Enabled = enableMotion
-
-            MacroZDownButton.Enabled = enableMotion
-            MacroZUpButton.Enabled = enableMotion
 
             MacroSpinDownButton.Enabled = enableMotion
             MacroSpinUpButton.Enabled = enableMotion

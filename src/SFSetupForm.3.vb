@@ -3,9 +3,8 @@ Partial Public Class SFSetupForm
 
     ''' <summary>
     ''' Reloads every setup control from helper.configs. Stored motion values are in drive units and
-    ''' are divided by DriveVariables(row, 5) for display. The rows are 0 elevator, 1 F, 2 R, 3 S, 4
-    ''' T, matching the limit labels in CheckInputValuesButton_Click. Double.Parse throws
-    ''' FormatException if that column holds non-numeric text.
+    ''' are divided by the drive's MOTORPITCH variable for display. Double.Parse throws
+    ''' FormatException if that variable holds non-numeric text.
     ''' </summary>
     Private Sub UpdateSettings2()
         helper.initializeDriveMovePosition(Enums.Drive.R, Enums.Position.STAGE, StagePosRNumbers)
@@ -37,13 +36,13 @@ Partial Public Class SFSetupForm
             WaferSizeComboBox.SelectedIndex = helper.configs.altSettingsIndex
 
             ' Then, we populate the relevant elevator cassette settings.
-            WaferSpacingNumbers.Value = helper.configs.ElevatorWaferSpacing(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(0, 5))
-            ' Elevator heights and spacing all use row 0. For example, a stored stroke of 102400
-            ' with a row 0 divisor of 51200 shows as 2.
-            StrokeNumbers.Value = helper.configs.ElevatorStroke(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(0, 5))
-            Wafer1ZNumbers.Value = helper.configs.ElevatorFirstWafer(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(0, 5))
-            InvertedStrokeNumbers.Value = helper.configs.ElevatorInvertedStroke(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(0, 5))
-            InvertedWafer1ZNumbers.Value = helper.configs.ElevatorInvertedFirstWafer(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(0, 5))
+            WaferSpacingNumbers.Value = helper.configs.ElevatorWaferSpacing(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.MOTORPITCH))
+            ' For example, a stored stroke of 102400 with an elevator MOTORPITCH of 51200 shows
+            ' as 2.
+            StrokeNumbers.Value = helper.configs.ElevatorStroke(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.MOTORPITCH))
+            Wafer1ZNumbers.Value = helper.configs.ElevatorFirstWafer(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.MOTORPITCH))
+            InvertedStrokeNumbers.Value = helper.configs.ElevatorInvertedStroke(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.MOTORPITCH))
+            InvertedWafer1ZNumbers.Value = helper.configs.ElevatorInvertedFirstWafer(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.MOTORPITCH))
             CassetteSizeLabelTextBox.Text = helper.configs.ElevatorSizeLabel(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex).ToString
 
             ' Spacing settings.
@@ -51,12 +50,10 @@ Partial Public Class SFSetupForm
             ' Slot numbers are shown as stored, with no division.
             InterpolateSlotEndNumberBox.Value = helper.configs.InterpolateSlotEnd(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex)
             InterpolateStartSlotNumberBox.Value = helper.configs.InterpolateSlotStart(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex)
-            ' R limits of the interpolation use row 2 and T limits use row 4, not the elevator
-            ' row.
-            InterpolateStartRNumbers.Value = helper.configs.InterpolateRStart(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(2, 5))
-            InterpolateEndRNumbers.Value = helper.configs.InterpolateREnd(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(2, 5))
-            InterpolateStartTNumbers.Value = helper.configs.InterpolateTStart(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(4, 5))
-            InterpolateEndTNumbers.Value = helper.configs.InterpolateTEnd(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(4, 5))
+            InterpolateStartRNumbers.Value = helper.configs.InterpolateRStart(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(Enums.Drive.R, Enums.DriveVariable.MOTORPITCH))
+            InterpolateEndRNumbers.Value = helper.configs.InterpolateREnd(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(Enums.Drive.R, Enums.DriveVariable.MOTORPITCH))
+            InterpolateStartTNumbers.Value = helper.configs.InterpolateTStart(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(Enums.Drive.T, Enums.DriveVariable.MOTORPITCH))
+            InterpolateEndTNumbers.Value = helper.configs.InterpolateTEnd(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(Enums.Drive.T, Enums.DriveVariable.MOTORPITCH))
 
             ' if it's disabled.  then il disable some settings.
 
@@ -102,12 +99,12 @@ Partial Public Class SFSetupForm
             End If
 
             ' Next we populate the mapper settings.
-            MapperSpeedNumbers.Value = helper.configs.MapperSpeed(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(0, 5))
-            ' Mapper speed is scaled by the elevator row, the same as the mapper heights.
-            MapperStartNumbers.Value = helper.configs.MapperStartHeight(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(0, 5))
-            MapperEndNumbers.Value = helper.configs.MapperEndHeight(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(0, 5))
-            MapperFirstWaferNumbers.Value = helper.configs.MapperFirstWafer(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(0, 5))
-            MapperMarginNumbers.Value = helper.configs.MapperErrorMargin(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(0, 5))
+            MapperSpeedNumbers.Value = helper.configs.MapperSpeed(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.MOTORPITCH))
+            ' Mapper speed is scaled by the elevator drive, the same as the mapper heights.
+            MapperStartNumbers.Value = helper.configs.MapperStartHeight(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.MOTORPITCH))
+            MapperEndNumbers.Value = helper.configs.MapperEndHeight(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.MOTORPITCH))
+            MapperFirstWaferNumbers.Value = helper.configs.MapperFirstWafer(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.MOTORPITCH))
+            MapperMarginNumbers.Value = helper.configs.MapperErrorMargin(helper.configs.CurrentCassette)(helper.configs.altSettingsIndex) / Double.Parse(helper.configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.MOTORPITCH))
 
             ' Then we should make the textboxes editable.
             WaferSpacingNumbers.Enabled = True
@@ -269,14 +266,12 @@ Partial Public Class SFSetupForm
 
 
         ' elevator test vars
-        ElevatorTestSlewSpeedTextBox.Text = Math.Round((Double.Parse(helper.configs.ElevatorTestSlewSpeed) / Double.Parse(helper.configs.DriveVariables(0, 5))), 4).ToString
+        ElevatorTestSlewSpeedTextBox.Text = Math.Round((Double.Parse(helper.configs.ElevatorTestSlewSpeed) / Double.Parse(helper.configs.DriveVariables(Enums.Drive.E, Enums.DriveVariable.MOTORPITCH))), 4).ToString
 
         ' vac check settings
-        EndEffectorVacuumDelayTextBox.Text = helper.configs.VacCheckDelays(0).ToString
-        ' VacCheckDelays index 1 is the stage and index 0 is the end effector, the same order as
-        ' VacInputs and VacOutputs. Setting these texts raises TextChanged, which forwards the
-        ' value back to helper.
-        StageVacuumDelayTextBox.Text = helper.configs.VacCheckDelays(1).ToString
+        EndEffectorVacuumDelayTextBox.Text = helper.configs.VacCheckDelays(Enums.Vac.End_effector).ToString
+        ' Setting these texts raises TextChanged, which forwards the value back to helper.
+        StageVacuumDelayTextBox.Text = helper.configs.VacCheckDelays(Enums.Vac.Stage).ToString
 
         ' Each motor settings control fills its own grids.
         ElevatorMotorSettings1.populateDataGrids()
@@ -290,47 +285,43 @@ Partial Public Class SFSetupForm
         RobotPortComboBox.SelectedItem = helper.configs.comport
 
         ' speeds, converted from microrotations/second to revolutions/second
-        TSlewSpeedTextBox.Text = Math.Round(CDbl(helper.configs.tSlewSpeed) / Double.Parse(helper.configs.DriveVariables(4, 5)), 4).ToString
-        ' F uses row 1. For example, a stored 25600 with a row 1 divisor of 51200 shows as 0.5,
-        ' rounded to 4 decimals.
-        FFastSlewSpeedTextBox.Text = Math.Round(CDbl(helper.configs.fFastSlewSpeed) / Double.Parse(helper.configs.DriveVariables(1, 5)), 4).ToString
-        FSlowSlewSpeedTextBox.Text = Math.Round(CDbl(helper.configs.fSlowSlewSpeed) / Double.Parse(helper.configs.DriveVariables(1, 5)), 4).ToString
+        TSlewSpeedTextBox.Text = Math.Round(helper.configs.tSlewSpeed / Double.Parse(helper.configs.DriveVariables(Enums.Drive.T, Enums.DriveVariable.MOTORPITCH)), 4).ToString
+        ' For example, a stored 25600 with an F MOTORPITCH of 51200 shows as 0.5, rounded to 4
+        ' decimals.
+        FFastSlewSpeedTextBox.Text = Math.Round(helper.configs.fFastSlewSpeed / Double.Parse(helper.configs.DriveVariables(Enums.Drive.F, Enums.DriveVariable.MOTORPITCH)), 4).ToString
+        FSlowSlewSpeedTextBox.Text = Math.Round(helper.configs.fSlowSlewSpeed / Double.Parse(helper.configs.DriveVariables(Enums.Drive.F, Enums.DriveVariable.MOTORPITCH)), 4).ToString
 
         ' F joystick settings:
         FJoystickCenterTextBox.Text = helper.configs.FJoystickCenter.ToString
         ' Center and deadband are shown as stored. Only range and speed are scaled.
         FJoystickDeadbandTextBox.Text = helper.configs.FJoystickDeadband.ToString
-        ' Range is multiplied by column 6 before dividing by column 5. For example, 100 * 256 /
-        ' 51200 = 0.5. Column 6 goes through Integer.Parse, so it must hold whole-number text.
-        FJoystickRangeTextBox.Text = Math.Round(CDbl(helper.configs.FJoystickRange * Integer.Parse(helper.configs.DriveVariables(1, 6))) / Double.Parse(helper.configs.DriveVariables(1, 5)), 4).ToString
-        FJoystickSpeedTextBox.Text = Math.Round(CDbl(helper.configs.FJoystickSpeed * Integer.Parse(helper.configs.DriveVariables(1, 6))) / Double.Parse(helper.configs.DriveVariables(1, 5)), 4).ToString
+        ' Range is multiplied by HT before dividing by MOTORPITCH. For example, 100 * 256 / 51200 =
+        ' 0.5. HT goes through Integer.Parse, so it must hold whole-number text.
+        FJoystickRangeTextBox.Text = Math.Round(CDbl(helper.configs.FJoystickRange * Integer.Parse(helper.configs.DriveVariables(Enums.Drive.F, Enums.DriveVariable.HT))) / Double.Parse(helper.configs.DriveVariables(Enums.Drive.F, Enums.DriveVariable.MOTORPITCH)), 4).ToString
+        FJoystickSpeedTextBox.Text = Math.Round(CDbl(helper.configs.FJoystickSpeed * Integer.Parse(helper.configs.DriveVariables(Enums.Drive.F, Enums.DriveVariable.HT))) / Double.Parse(helper.configs.DriveVariables(Enums.Drive.F, Enums.DriveVariable.MOTORPITCH)), 4).ToString
 
         ' S joystick settings:
         SJoystickCenterTextBox.Text = helper.configs.SJoystickCenter.ToString
         SJoystickDeadbandTextBox.Text = helper.configs.SJoystickDeadband.ToString
-        ' S joystick uses row 3 for both factors.
-        SJoystickSpeedTextBox.Text = Math.Round(CDbl(helper.configs.SJoystickSpeed * Integer.Parse(helper.configs.DriveVariables(3, 6))) / Double.Parse(helper.configs.DriveVariables(3, 5)), 4).ToString
-        SJoystickRangeTextBox.Text = Math.Round(CDbl(helper.configs.SJoystickRange * Integer.Parse(helper.configs.DriveVariables(3, 6))) / Double.Parse(helper.configs.DriveVariables(3, 5)), 4).ToString
+        ' S joystick uses the S drive's variables for both factors.
+        SJoystickSpeedTextBox.Text = Math.Round(CDbl(helper.configs.SJoystickSpeed * Integer.Parse(helper.configs.DriveVariables(Enums.Drive.S, Enums.DriveVariable.HT))) / Double.Parse(helper.configs.DriveVariables(Enums.Drive.S, Enums.DriveVariable.MOTORPITCH)), 4).ToString
+        SJoystickRangeTextBox.Text = Math.Round(CDbl(helper.configs.SJoystickRange * Integer.Parse(helper.configs.DriveVariables(Enums.Drive.S, Enums.DriveVariable.HT))) / Double.Parse(helper.configs.DriveVariables(Enums.Drive.S, Enums.DriveVariable.MOTORPITCH)), 4).ToString
 
         'update the pulldowns in the IO configs for the mirror cassette.
 
-        helper.populateIOComboBox(CassetteSwitchIOComboBox, helper.configs.CassetteSwitchIO(1))
-        ' The wafer-size inputs are keyed 2, 4, 8, 16, 32, for sizes 3, 4, 5, 6, 8 in that order.
-        ' The cassette switch itself uses key 1.
-        helper.populateIOComboBox(WaferSize3IOComboBox, helper.configs.CassetteSwitchIO(2))
-        helper.populateIOComboBox(WaferSize4IOComboBox, helper.configs.CassetteSwitchIO(4))
-        helper.populateIOComboBox(WaferSize5IOComboBox, helper.configs.CassetteSwitchIO(8))
-        helper.populateIOComboBox(WaferSize6IOComboBox, helper.configs.CassetteSwitchIO(16))
-        helper.populateIOComboBox(WaferSize8IOComboBox, helper.configs.CassetteSwitchIO(32))
+        helper.populateIOComboBox(CassetteSwitchIOComboBox, helper.configs.CassetteSwitchIO(Enums.CassetteSwitch.HBAR))
+        helper.populateIOComboBox(WaferSize3IOComboBox, helper.configs.CassetteSwitchIO(Enums.CassetteSwitch.S_3))
+        helper.populateIOComboBox(WaferSize4IOComboBox, helper.configs.CassetteSwitchIO(Enums.CassetteSwitch.S_4))
+        helper.populateIOComboBox(WaferSize5IOComboBox, helper.configs.CassetteSwitchIO(Enums.CassetteSwitch.S_5))
+        helper.populateIOComboBox(WaferSize6IOComboBox, helper.configs.CassetteSwitchIO(Enums.CassetteSwitch.S_6))
+        helper.populateIOComboBox(WaferSize8IOComboBox, helper.configs.CassetteSwitchIO(Enums.CassetteSwitch.S_8))
         helper.populateIOComboBox(SystemVacSensorIOComboBox, helper.configs.SystemVacSensor)
-        ' VacInputs index 1 is the stage sensor and index 0 is the end effector.
-        helper.populateIOComboBox(StageVacSensorIOComboBox, helper.configs.VacInputs(1))
-        helper.populateIOComboBox(EndEffectorVacSensorIOComboBox, helper.configs.VacInputs(0))
+        helper.populateIOComboBox(StageVacSensorIOComboBox, helper.configs.VacInputs(Enums.Vac.Stage))
+        helper.populateIOComboBox(EndEffectorVacSensorIOComboBox, helper.configs.VacInputs(Enums.Vac.End_effector))
         helper.populateIOComboBox(WaferMapperSensorIOComboBox, helper.configs.mapper_sensor_io)
         helper.populateIOComboBox(MapperEnableIOComboBox, helper.configs.mapper_enable_io)
-        ' VacOutputs uses the same index order as VacInputs.
-        helper.populateIOComboBox(StageVacSolenoidIOComboBox, helper.configs.VacOutputs(1))
-        helper.populateIOComboBox(EndEffectorVacSolenoidIOComboBox, helper.configs.VacOutputs(0))
+        helper.populateIOComboBox(StageVacSolenoidIOComboBox, helper.configs.VacOutputs(Enums.Vac.Stage))
+        helper.populateIOComboBox(EndEffectorVacSolenoidIOComboBox, helper.configs.VacOutputs(Enums.Vac.End_effector))
 
     End Sub
 
@@ -382,13 +373,12 @@ Partial Public Class SFSetupForm
 
     Private Sub CheckInputValuesButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckInputValuesButton.Click
         ' These three arrays are read by matching index: IO location, display label and prefix.
-        ' They must keep the same length (17) and the same order. Drive limit rows are 0 elevator,
-        ' 2 R, 4 T, 5 U and 1 F.
-        Dim IOLocations() As Enums.IOLocation = {helper.configs.CassetteSwitchIO(1), helper.configs.SystemVacSensor, helper.configs.CassetteSwitchIO(2), _
-                        helper.configs.CassetteSwitchIO(4), helper.configs.CassetteSwitchIO(8), helper.configs.CassetteSwitchIO(16), _
-                        helper.configs.CassetteSwitchIO(32), helper.configs.VacInputs(0), helper.configs.VacInputs(1), helper.configs.mapper_sensor_io, _
-                        helper.configs.DrivePlusLimit(0), helper.configs.DriveMinusLimit(0), helper.configs.DrivePlusLimit(2), helper.configs.DriveMinusLimit(2), _
-                        helper.configs.DrivePlusLimit(4), helper.configs.DrivePlusLimit(5), helper.configs.DriveMinusLimit(1)}
+        ' They must keep the same length (17) and the same order.
+        Dim IOLocations() As Enums.IOLocation = {helper.configs.CassetteSwitchIO(Enums.CassetteSwitch.HBAR), helper.configs.SystemVacSensor, helper.configs.CassetteSwitchIO(Enums.CassetteSwitch.S_3), _
+                        helper.configs.CassetteSwitchIO(Enums.CassetteSwitch.S_4), helper.configs.CassetteSwitchIO(Enums.CassetteSwitch.S_5), helper.configs.CassetteSwitchIO(Enums.CassetteSwitch.S_6), _
+                        helper.configs.CassetteSwitchIO(Enums.CassetteSwitch.S_8), helper.configs.VacInputs(Enums.Vac.End_effector), helper.configs.VacInputs(Enums.Vac.Stage), helper.configs.mapper_sensor_io, _
+                        helper.configs.DrivePlusLimit(Enums.Drive.E), helper.configs.DriveMinusLimit(Enums.Drive.E), helper.configs.DrivePlusLimit(Enums.Drive.R), helper.configs.DriveMinusLimit(Enums.Drive.R), _
+                        helper.configs.DrivePlusLimit(Enums.Drive.T), helper.configs.DrivePlusLimit(Enums.Drive.U), helper.configs.DriveMinusLimit(Enums.Drive.F)}
 
         Dim linkedObjects() As Label = {CassetteSwitchLabel, SystemVacuumLabel, WaferSize3Label, WaferSize4Label, WaferSize5Label, WaferSize6Label, WaferSize8Label, EndEffectorVacuumLabel, StageVacuumLabel, _
                         MapperSensorLabel, ElevatorPlusLimitLabel, ElevatorMinusLimitLabel, RPlusLimitLabel, RMinusLimitLabel, TPlusLimitLabel, UPlusLimitLabel, FMinusLimitLabel}
@@ -487,9 +477,9 @@ Partial Public Class SFSetupForm
     Public Sub updateVacuumStateLabels2(ByVal valve As Enums.Vac, ByVal state As Boolean)
         Dim label As Label = Nothing
         Select Case valve
-            Case Is = Enums.Vac.End_effector
+            Case Enums.Vac.End_effector
                 label = EndEffectorVacuumStateLabel
-            Case Is = Enums.Vac.Stage
+            Case Enums.Vac.Stage
                 label = StageVacuumStateLabel
             Case Else
                 Exit Sub

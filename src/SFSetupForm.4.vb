@@ -1,15 +1,6 @@
-Imports System.IO.Ports
-
-
 Partial Public Class SFSetupForm
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Control handlers on this form do no motion themselves: they pass the control or its value to
-    ''' helper. Motion buttons go through runThreadedCommand as (command, slot, drive, position,
-    ''' option text). Only the cassette get/put buttons send a slot other than 0 or a non-empty
-    ''' option.
-    ''' </summary>
     Private Sub MacroSpinUpButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MacroSpinUpButton.Click
         ' Sends the same command and arguments as MacroZUpButton_Click.
         helper.runThreadedCommand(Enums.ThreadedCommand.MoveMotorToPosition, 0, Enums.Drive.S, Enums.Position.UP, "")
@@ -149,7 +140,6 @@ Partial Public Class SFSetupForm
             WaferSize8IOComboBox.Enabled = True
             StageVacSensorIOComboBox.Enabled = True
             EndEffectorVacSensorIOComboBox.Enabled = True
-            EndEffectorVacSensorIOComboBox.Enabled = True
             WaferMapperSensorIOComboBox.Enabled = True
             StageVacSolenoidIOComboBox.Enabled = True
             EndEffectorVacSolenoidIOComboBox.Enabled = True
@@ -175,7 +165,6 @@ Partial Public Class SFSetupForm
             WaferSize6IOComboBox.Enabled = False
             WaferSize8IOComboBox.Enabled = False
             StageVacSensorIOComboBox.Enabled = False
-            EndEffectorVacSensorIOComboBox.Enabled = False
             EndEffectorVacSensorIOComboBox.Enabled = False
             WaferMapperSensorIOComboBox.Enabled = False
             StageVacSolenoidIOComboBox.Enabled = False
@@ -271,15 +260,15 @@ Partial Public Class SFSetupForm
 
     End Sub
 
-    Private Sub BackPutPositionRadioButton_CheckedChanged(sender As Object, e As EventArgs) Handles PutPositionRadioButton.CheckedChanged
-        helper.BackPutPositionRadioButton_CheckedChanged(PutPositionRadioButton)
+    Private Sub PutPositionRadioButton_CheckedChanged(sender As Object, e As EventArgs) Handles PutPositionRadioButton.CheckedChanged
+        helper.PutPositionRadioButton_CheckedChanged(PutPositionRadioButton)
 
     End Sub
 
 
 
-    Private Sub BackGetPositionRadioButton_CheckedChanged(sender As Object, e As EventArgs) Handles GetPositionRadioButton.CheckedChanged
-        helper.BackGetPositionRadioButton_CheckedChanged(GetPositionRadioButton)
+    Private Sub GetPositionRadioButton_CheckedChanged(sender As Object, e As EventArgs) Handles GetPositionRadioButton.CheckedChanged
+        helper.GetPositionRadioButton_CheckedChanged(GetPositionRadioButton)
 
     End Sub
 
@@ -396,10 +385,10 @@ Partial Public Class SFSetupForm
 
 
     Private Sub RobotPortComboBox_SelectedIndexChanged(sender As Object, e As EventArgs) Handles RobotPortComboBox.SelectedIndexChanged
-        helper.RobotPortTextBox_TextChanged(RobotPortComboBox)
+        helper.RobotPortComboBox_SelectedIndexChanged(RobotPortComboBox)
     End Sub
 
-    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles MoveMapRButton.Click
+    Private Sub MoveMapRButton_Click(sender As System.Object, e As System.EventArgs) Handles MoveMapRButton.Click
         helper.runThreadedCommand(Enums.ThreadedCommand.MoveMotorToPosition, 0, Enums.Drive.R, Enums.Position.MAPPING, "")
     End Sub
 
@@ -623,11 +612,11 @@ Partial Public Class SFSetupForm
 
     Private Sub FJoystickRangeTextBox_TextChanged(sender As Object, e As EventArgs) Handles FJoystickRangeTextBox.TextChanged
         Try
-            ' The typed range is scaled by DriveVariables(1, 5) and divided by 300 before it is
+            ' The typed range is scaled by the F drive's MOTORPITCH and divided by 300 before it is
             ' stored. For example, 150 typed with a drive variable of "2000" stores 150 * 2000 /
             ' 300 = 1000. CInt rounds the result. A failed parse of either number, or a result too
             ' large for Integer, turns the box red and keeps the previous stored range.
-            helper.configs.FJoystickRange = CInt(Double.Parse(Me.FJoystickRangeTextBox.Text) * Double.Parse(helper.configs.DriveVariables(1, 5)) / 300)
+            helper.configs.FJoystickRange = CInt(Double.Parse(Me.FJoystickRangeTextBox.Text) * Double.Parse(helper.configs.DriveVariables(Enums.Drive.F, Enums.DriveVariable.MOTORPITCH)) / 300)
             Me.FJoystickRangeTextBox.BackColor = Color.White
 
         Catch ex As Exception

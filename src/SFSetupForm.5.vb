@@ -3,10 +3,10 @@ Partial Public Class SFSetupForm
 
     Private Sub FJoystickSpeedTextBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FJoystickSpeedTextBox.TextChanged
         Try
-            ' The typed value is scaled by DriveVariables(1, 5) / 300 before it is stored. For
+            ' The typed value is scaled by the F drive's MOTORPITCH / 300 before it is stored. For
             ' example, typing 150 with a drive variable of "2000" stores 150 * 2000 / 300 = 1000.
             ' CInt rounds to the nearest integer, so 333.33 becomes 333.
-            helper.configs.FJoystickSpeed = CInt((Double.Parse(FJoystickSpeedTextBox.Text) * Double.Parse(helper.configs.DriveVariables(1, 5)) / 300))
+            helper.configs.FJoystickSpeed = CInt((Double.Parse(FJoystickSpeedTextBox.Text) * Double.Parse(helper.configs.DriveVariables(Enums.Drive.F, Enums.DriveVariable.MOTORPITCH)) / 300))
             ' If either parse fails, or the result overflows Integer, the box turns red and the
             ' config keeps its previous value.
             FJoystickSpeedTextBox.BackColor = Color.White
@@ -38,9 +38,8 @@ Partial Public Class SFSetupForm
 
     Private Sub SJoystickSpeedTextBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SJoystickSpeedTextBox.TextChanged
         Try
-            ' The S speed uses row 3 of DriveVariables, where the F speed uses row 1. The same
-            ' /300 scaling applies, so 150 with "600" stores 300.
-            helper.configs.SJoystickSpeed = CInt((Double.Parse(SJoystickSpeedTextBox.Text) * Double.Parse(helper.configs.DriveVariables(3, 5)) / 300))
+            ' The same /300 scaling as the F speed applies, so 150 with "600" stores 300.
+            helper.configs.SJoystickSpeed = CInt((Double.Parse(SJoystickSpeedTextBox.Text) * Double.Parse(helper.configs.DriveVariables(Enums.Drive.S, Enums.DriveVariable.MOTORPITCH)) / 300))
             SJoystickSpeedTextBox.BackColor = Color.White
         Catch ex As Exception
             SJoystickSpeedTextBox.BackColor = Color.Red
@@ -49,9 +48,9 @@ Partial Public Class SFSetupForm
 
     Private Sub SJoystickRangeTextBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SJoystickRangeTextBox.TextChanged
         Try
-            ' Range is scaled exactly like the S speed, so changing DriveVariables(3, 5) changes
-            ' what both stored values mean.
-            helper.configs.SJoystickRange = CInt((Double.Parse(SJoystickRangeTextBox.Text) * Double.Parse(helper.configs.DriveVariables(3, 5)) / 300))
+            ' Range is scaled exactly like the S speed, so changing the S drive's MOTORPITCH
+            ' changes what both stored values mean.
+            helper.configs.SJoystickRange = CInt((Double.Parse(SJoystickRangeTextBox.Text) * Double.Parse(helper.configs.DriveVariables(Enums.Drive.S, Enums.DriveVariable.MOTORPITCH)) / 300))
             SJoystickRangeTextBox.BackColor = Color.White
         Catch ex As Exception
             SJoystickRangeTextBox.BackColor = Color.Red
@@ -301,19 +300,6 @@ Partial Public Class SFSetupForm
     End Sub
 
 
-    ''' <summary>
-    ''' This handler only colours the box. LogMessageDisplayIntervalTextBox_TextChanged_1 handles
-    ''' the same event and stores the value.
-    ''' </summary>
-    Private Sub LogMessageDisplayIntervalTextBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LogMessageDisplayIntervalTextBox.TextChanged
-        Try
-            Dim i As Integer = Integer.Parse(LogMessageDisplayIntervalTextBox.Text)
-            LogMessageDisplayIntervalTextBox.BackColor = Color.White
-        Catch ex As Exception
-            LogMessageDisplayIntervalTextBox.BackColor = Color.Red
-        End Try
-    End Sub
-
     Private Sub ChangeUserPasswordButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ChangeUserPasswordButton.Click
         Dim inputBox As New SetPasswordDialog
         inputBox.password = helper.configs.UserPassword
@@ -351,7 +337,7 @@ Partial Public Class SFSetupForm
         helper.configs.waitBeforeMacro = WaitBeforeMacroCheckBox.Checked
     End Sub
 
-    Private Sub CheckCassetteIntervalTextBox_TextChanged_1(sender As Object, e As EventArgs) Handles CheckCassetteIntervalTextBox.TextChanged
+    Private Sub CheckCassetteIntervalTextBox_TextChanged(sender As Object, e As EventArgs) Handles CheckCassetteIntervalTextBox.TextChanged
         Try
             ' Non-integer text turns the box red and leaves the interval unchanged.
             helper.configs.AutoCheckCassetteInterval = Integer.Parse(CheckCassetteIntervalTextBox.Text)
@@ -361,10 +347,8 @@ Partial Public Class SFSetupForm
         End Try
     End Sub
 
-    Private Sub LogMessageDisplayIntervalTextBox_TextChanged_1(sender As Object, e As EventArgs) Handles LogMessageDisplayIntervalTextBox.TextChanged
+    Private Sub LogMessageDisplayIntervalTextBox_TextChanged(sender As Object, e As EventArgs) Handles LogMessageDisplayIntervalTextBox.TextChanged
         Try
-            ' This is the handler that stores the interval. Both handlers colour the box the same
-            ' way, so their order does not affect the display.
             helper.configs.LogMessageDisplayInterval = Integer.Parse(LogMessageDisplayIntervalTextBox.Text)
             LogMessageDisplayIntervalTextBox.BackColor = Color.White
         Catch ex As Exception

@@ -13,9 +13,6 @@ Partial Public Class SFSetupForm
     Friend WithEvents Label92 As System.Windows.Forms.Label
     Friend WithEvents AutoRehomeHoursNumbers As System.Windows.Forms.NumericUpDown
 
-    ''' <summary>
-    ''' Dim at class level makes this field Private to SFSetupForm and all its partial parts. Like
-    ''' any Boolean field, it starts as False.
-    ''' </summary>
+    ' True while UpdateCassetteSize2 refills WaferSizeComboBox; WaferSizeComboBox_SelectedIndexChanged then ignores the change.
     Dim updatingCassetteSize As Boolean
 End Class
