@@ -1,8 +1,6 @@
 Partial Public Class SFHandler
     Inherits System.Windows.Forms.Form
 
-#Region " Windows Form Designer generated code "
-
     ''' <summary>
     ''' Each slot handler passes its checkbox and its 1-based slot number to the core.
     ''' </summary>
@@ -22,15 +20,12 @@ Partial Public Class SFHandler
         theCore.handleCheckChanged(SelectedSlot25, 25)
     End Sub
 
-#End Region
-
     Private Sub setfont()
 
         ' The Windows Forms Timer interval is in milliseconds and must be at least 1, or setting
         ' it throws.
         Timer1.Interval = theCore.configs.LogMessageDisplayInterval
 
-        'coloops
         SelectedSlotColorLabel.ForeColor = theCore.configs.SelectedSlot
         ' Each legend label gets the same fore and back colour, so it shows as a solid swatch of
         ' that slot state.
@@ -370,8 +365,8 @@ Partial Public Class SFHandler
         StartCassetteButton.BeginInvoke(New Action(Of String)(AddressOf doCassetteSizeUpdate2), cassetteSizeString)
     End Sub
 
-    Public Sub doCassetteCycleRunning(ByVal enable As Boolean) Handles theCore.CassetteCycleRunningChanged
-        StartCassetteButton.BeginInvoke(New Action(Of Boolean)(AddressOf doCassetteCycleRunning2), enable)
+    Public Sub doCassetteCycleRunning(ByVal running As Boolean) Handles theCore.CassetteCycleRunningChanged
+        StartCassetteButton.BeginInvoke(New Action(Of Boolean)(AddressOf doCassetteCycleRunning2), running)
     End Sub
 
     Public Sub doEnableSetupPanel(ByVal enable As Boolean) Handles theCore.EnableSetupPanel
@@ -382,8 +377,8 @@ Partial Public Class SFHandler
         StartCassetteButton.BeginInvoke(New Action(Of Boolean)(AddressOf doEnableManualMacro2), enable)
     End Sub
 
-    Public Sub doNowHoming(ByVal enable As Boolean, ByVal allowHomeButton As Boolean) Handles theCore.NowHoming
-        StartCassetteButton.BeginInvoke(New Action(Of Boolean, Boolean)(AddressOf doNowHoming2), enable, allowHomeButton)
+    Public Sub doNowHoming(ByVal homing As Boolean, ByVal allowHomeButton As Boolean) Handles theCore.NowHoming
+        StartCassetteButton.BeginInvoke(New Action(Of Boolean, Boolean)(AddressOf doNowHoming2), homing, allowHomeButton)
     End Sub
 
     Public Sub doCheckCheckBox(ByVal slot As Integer, ByVal checked As Boolean) Handles theCore.CheckCheckBox
@@ -404,7 +399,7 @@ Partial Public Class SFHandler
 
 #End Region
 
-#Region "core event handlers - second part"
+#Region "core event handlers (UI thread)"
 
     ''' <summary>
     ''' The number of options decides which buttons are used. 1 uses Retry. 2 uses Yes and No. 3
@@ -555,25 +550,25 @@ Partial Public Class SFHandler
     ''' paused, or while PauseButton is disabled, only the saved flags change, as in
     ''' doEnableSizeselection2.
     ''' </summary>
-    Public Sub doCassetteCycleRunning2(ByVal enable As Boolean)
+    Public Sub doCassetteCycleRunning2(ByVal running As Boolean)
         If theCore.IsPaused Or Not PauseButton.Enabled Then
-            StartCassetteButtonenabled = Not enable
-            WaferSizeComboBoxenabled = Not enable
-            HomeHandlerButtonenabled = Not enable
-            MapCassetteButtonenabled = Not enable
-            AddRecipeButtonenabled = Not enable
-            SaveRecipeChangesButtonenabled = Not enable
-            DeleteRecipeButtonenabled = Not enable
-            RecipeListBoxenabled = Not enable
+            StartCassetteButtonenabled = Not running
+            WaferSizeComboBoxenabled = Not running
+            HomeHandlerButtonenabled = Not running
+            MapCassetteButtonenabled = Not running
+            AddRecipeButtonenabled = Not running
+            SaveRecipeChangesButtonenabled = Not running
+            DeleteRecipeButtonenabled = Not running
+            RecipeListBoxenabled = Not running
         Else
-            StartCassetteButton.Enabled = Not enable
-            WaferSizeComboBox.Enabled = Not enable
-            HomeHandlerButton.Enabled = Not enable
-            MapCassetteButton.Enabled = Not enable
-            AddRecipeButton.Enabled = Not enable
-            SaveRecipieChangesButton.Enabled = Not enable
-            DeleteRecipeButton.Enabled = Not enable
-            RecipeListBox.Enabled = Not enable
+            StartCassetteButton.Enabled = Not running
+            WaferSizeComboBox.Enabled = Not running
+            HomeHandlerButton.Enabled = Not running
+            MapCassetteButton.Enabled = Not running
+            AddRecipeButton.Enabled = Not running
+            SaveRecipieChangesButton.Enabled = Not running
+            DeleteRecipeButton.Enabled = Not running
+            RecipeListBox.Enabled = Not running
         End If
     End Sub
 

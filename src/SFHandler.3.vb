@@ -19,23 +19,23 @@ Partial Public Class SFHandler
     Private SubStatusTimer As Integer
     Private lastDisplayedSender As String
 
-    Public Sub doNowHoming2(enable As Boolean, allowHomeButton As Boolean)
+    Public Sub doNowHoming2(homing As Boolean, allowHomeButton As Boolean)
 
-        ' A repeated enable while already rehoming does nothing, so controls and pause state are
+        ' A repeated homing signal while already rehoming does nothing, so controls and pause state are
         ' not touched twice.
-        If enable And theCore.isRehoming Then
+        If homing And theCore.isRehoming Then
 
         Else
 
-            theCore.isRehoming = enable
+            theCore.isRehoming = homing
 
             ' When rehoming ends with the home button allowed and the core paused, the pause
             ' handler is run again.
-            If theCore.IsPaused And allowHomeButton And enable = False Then
+            If theCore.IsPaused And allowHomeButton And homing = False Then
                 PauseButton_Click(Nothing, Nothing)
             End If
 
-            If enable Then
+            If homing Then
                 DisableAllControls()
                 HomeHandlerButton.Enabled = allowHomeButton
             Else
@@ -45,8 +45,8 @@ Partial Public Class SFHandler
 
             ' These run after the all-controls calls so that their values win. The setup button
             ' takes its stored flag, whatever the all-controls calls did.
-            ResetCassetteButton.Enabled = Not enable
-            PauseButton.Enabled = Not enable
+            ResetCassetteButton.Enabled = Not homing
+            PauseButton.Enabled = Not homing
             ShowSetupButton.Enabled = ShowSetupButtonenabled
 
         End If
@@ -228,7 +228,7 @@ Partial Public Class SFHandler
     Private Sub ShowSetupButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowSetupButton.Click
 
         Dim WasNotPaused As Boolean = False
-        Dim closing As Boolean = False
+        Dim pausedWithoutButton As Boolean = False
 
         ' If pausing is possible, the normal pause handler is used and undone afterwards.
         ' Otherwise IsPaused is set directly, and the setup button is disabled while the panel is
@@ -239,7 +239,7 @@ Partial Public Class SFHandler
 
             Me.PauseButton_Click(Nothing, Nothing)
         ElseIf theCore.IsPaused = False Then
-            closing = True
+            pausedWithoutButton = True
             theCore.IsPaused = True
 
             Me.ShowSetupButton.Enabled = False
@@ -262,7 +262,7 @@ Partial Public Class SFHandler
         DebugClickThingsTimer.Enabled = theCore.configs.DoRandomButtonClicks
         ' The pause is undone only if the pause button is still enabled after setup.
         If WasNotPaused And PauseButton.Enabled Then PauseButton_Click(Nothing, Nothing)
-        If closing Then theCore.IsPaused = False
+        If pausedWithoutButton Then theCore.IsPaused = False
         ' Runs on every path, including the one that disabled the button above.
         Me.ShowSetupButton.Enabled = True
     End Sub

@@ -184,7 +184,7 @@ Partial Public Class SFHandler
 
             ' This appends to the designer text, so the label must not be set again elsewhere or
             ' the suffix would repeat.
-            Me.VersionNumberLabel.Text &= " 1.2"
+            Me.VersionNumberLabel.Text &= Core.Version
             setfont()
 
             ' This loop relies on getSelectedSlotCheckBox returning a checkbox for every value
