@@ -1,5 +1,3 @@
-
-
 Namespace Enums
 
     Public Enum LynxVariable
